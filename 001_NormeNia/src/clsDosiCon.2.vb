@@ -11,6 +11,55 @@ Partial Public Class clsDosiCon
 #Region "Download-Funktionen"
 
     ''' <summary>
+    ''' Deletes one person's local rows: the EmployeeDTO rows of the employee in that company or of
+    ''' lPersonID (0 = none given), their person and context rows, and the EmployeeIdentifier once
+    ''' no EmployeeDTO row refers to it any more. Returns False with the reason in Msg.
+    ''' </summary>
+    Public Function DeleteLocalEmployee(ByVal lEmployeeKey As Long, ByVal lCompanyKey As Long, ByVal lPersonID As Long) As Boolean
+        Dim sWhere As String
+        Dim oCmd As SqlCommand
+
+        m_CurrentMethod = System.Reflection.MethodBase.GetCurrentMethod.Name
+
+        If m_Conn.State = ConnectionState.Closed Then
+            SetMessageError("Database closed")
+            Return False
+        End If
+
+        ' The EmployeeDTO rows of this person
+        sWhere = "((@personID > 0 and personData = @personID) or " &
+                 "(employeeId in (select ID from dbo.EmployeeIdentifier where employeeKey = @employeeKey) and " &
+                 "companyId in (select ID from dbo.CompanyIdentifier where companyKey = @companyKey)))"
+
+        oCmd = New SqlCommand
+        oCmd.Connection = m_Conn
+        oCmd.CommandType = CommandType.Text
+        SetCmdParameter(oCmd, "employeeKey", lEmployeeKey, True)
+        SetCmdParameter(oCmd, "companyKey", lCompanyKey, True)
+        SetCmdParameter(oCmd, "personID", lPersonID, True)
+
+        Try
+            ' Context and person rows go first, because they are found through EmployeeDTO.
+            oCmd.CommandText = "delete from dbo.EmployeeContextDTO where ID in (select contextData from dbo.EmployeeDTO where " & sWhere & ")"
+            oCmd.ExecuteNonQuery()
+            oCmd.CommandText = "delete from dbo.EmployeePersonDTO where ID = @personID or ID in (select personData from dbo.EmployeeDTO where " & sWhere & ")"
+            oCmd.ExecuteNonQuery()
+            oCmd.CommandText = "delete from dbo.EmployeeDTO where " & sWhere
+            oCmd.ExecuteNonQuery()
+            oCmd.CommandText = "delete from dbo.EmployeeIdentifier where employeeKey = @employeeKey and " &
+                               "ID not in (select employeeId from dbo.EmployeeDTO where employeeId is not null)"
+            oCmd.ExecuteNonQuery()
+            Return True
+        Catch ex As Exception
+            SetMessageError(ex.Message)
+            Return False
+        Finally
+            oCmd.Dispose()
+        End Try
+
+    End Function
+
+    ''' <summary>
     ''' Deletes one measurement result and its dependent rows. Returns 0 on success and -1 at the
     ''' first failing step; rows deleted by earlier steps stay deleted.
     ''' </summary>
@@ -312,12 +361,12 @@ Partial Public Class clsDosiCon
                     Return -1
                 End If
 
-                sErrMsg = DBCreateField(m_Conn, sENum, "Nr", eDBFieldType.int, 0, "0", False)
+                sErrMsg = DBCreateField(m_Conn, sENum, "Nr", eDBFieldType.TypeInt, 0, "0", False)
                 If Len(sErrMsg) > 0 Then
                     Return -1
                 End If
 
-                sErrMsg = DBCreateField(m_Conn, sENum, "Name", eDBFieldType.varchar, 50, "", False)
+                sErrMsg = DBCreateField(m_Conn, sENum, "Name", eDBFieldType.TypeChar, 50, "", False)
                 If Len(sErrMsg) > 0 Then
                     Return -1
                 End If
@@ -357,7 +406,7 @@ Partial Public Class clsDosiCon
             Next
 
             ' Textfeld anlegen
-            sErrMsg = DBCreateField(m_Conn, sENum, "Text", eDBFieldType.varchar, 200, "", True)
+            sErrMsg = DBCreateField(m_Conn, sENum, "Text", eDBFieldType.TypeChar, 200, "", True)
             If Len(sErrMsg) > 0 Then
                 Return -1
             End If

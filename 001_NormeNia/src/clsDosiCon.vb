@@ -312,6 +312,24 @@ Partial Public Class clsDosiCon
             m_DBConnected = False
         End If
     End Sub
+
+    ''' <summary>
+    ''' Structure check of the local database, run on every start: the code tables are created
+    ''' where missing and filled from the service's enums. Returns 0, or -1 with the reason in Msg.
+    ''' </summary>
+    Public Function DatabaseEdit() As Integer
+        m_CurrentMethod = System.Reflection.MethodBase.GetCurrentMethod.Name
+        If m_Conn.State <> ConnectionState.Open Then
+            SetMessageError("Database closed")
+            Return -1
+        End If
+        Try
+            Return WriteEnums()
+        Catch ex As Exception
+            SetMessageError(ex.Message)
+            Return -1
+        End Try
+    End Function
 #End Region
 
 End Class

@@ -133,7 +133,7 @@ Public Class frmInit
 		oColumn.ColumnName = "Nr"
 		oData.Columns.Add(oColumn)
 
-		oData.Rows.Add("Produktiv", NormeNia.clsDosiCon.ClientMode.Productive)
+		oData.Rows.Add("Produktiv", NormeNia.clsDosiCon.ClientMode.Prod)
 		oData.Rows.Add("Demo", NormeNia.clsDosiCon.ClientMode.Demo)
 		oData.Rows.Add("Test", NormeNia.clsDosiCon.ClientMode.Test)
 
@@ -145,7 +145,7 @@ Public Class frmInit
 			' Outside developer mode the environment is always forced to Productive and locked, so
 			' Save always stores Productive there.
 			If Not EvtaRex.Basics.Setting.DevMode Then
-				.SelectedValue = NormeNia.clsDosiCon.ClientMode.Productive
+				.SelectedValue = NormeNia.clsDosiCon.ClientMode.Prod
 				.Enabled = False
 			End If
 		End With

@@ -225,7 +225,7 @@ Partial Public Class frmPerson
       .placeOfBirth = Replace(Trim(txtGeburtsort.Text), "'", "´")
       .nationalitaet1 = cmbNation.Text
       .ssrNummer = Replace(Trim(txtSSR.Text), "'", "´")
-      .radProtArea = IIf(optKat.CheckedIndex = 0, radProtArea.controlled, radProtArea.supervised)
+      .radProtArea = IIf(optKat.CheckedIndex = 0, radProtArea.A, radProtArea.B)
       .radProtAreaSpecified = True
 
     End With
@@ -236,7 +236,7 @@ Partial Public Class frmPerson
             }
 
     Dim con As New employeeContextDTO() With {
-              .monitoringReason = monitoringReason.general,
+              .monitoringReason = monitoringReason.RAD_PROT,
               .openSubstance = IIf(optOpenNuc.CheckedIndex = 0, True, False),
               .nuclide1 = Nothing
             }
@@ -355,13 +355,13 @@ Partial Public Class frmPerson
       .assignOnShipment = IIf(optDosimeter.CheckedIndex = 0, True, False)
       .nationalitaet1 = cmbNation.Text
       .ssrNummer = Replace(Trim(txtSSR.Text), "'", "´")
-      .radProtArea = IIf(optKat.CheckedIndex = 0, radProtArea.controlled, radProtArea.supervised)
+      .radProtArea = IIf(optKat.CheckedIndex = 0, radProtArea.A, radProtArea.B)
       .radProtAreaSpecified = True
 
     End With
 
     Dim con As New employeeContextDTO() With {
-                  .monitoringReason = monitoringReason.general,
+                  .monitoringReason = monitoringReason.RAD_PROT,
                   .openSubstance = IIf(optOpenNuc.CheckedIndex = 0, True, False),
                   .nuclide1 = Nothing
                 }

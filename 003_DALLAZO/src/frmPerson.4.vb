@@ -37,7 +37,7 @@ Partial Public Class frmPerson
             cmbNation2.Text = oEmployeeDTO.personData.nationalitaet2
             txtSSR.Text = .ssrNummer
             optMonitored.CheckedIndex = IIf(.currentlyMonitored, 0, 1)
-            optKat.CheckedIndex = IIf(.radProtArea = radProtArea.kontrollBereich, 0, 1)
+            optKat.CheckedIndex = IIf(.radProtArea = radProtArea.A, 0, 1)
             ' Values flagged as not specified leave the combo as it was.
             If .jobClassificationSpecified Then cmbJob.Value = .jobClassification
             optDosimeter.CheckedIndex = IIf(.assignOnShipment, 0, 1)
