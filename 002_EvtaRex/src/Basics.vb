@@ -426,7 +426,7 @@ Public Class Basics
         Dim tDate As Date = sDate
         Dim sAusgabe As String = Year(tDate).ToString + "/" +
         Format(Month(tDate), "00").ToString + "/" +
-        Format(Day(tDate), "00").ToString
+        Format(DateAndTime.Day(tDate), "00").ToString
         CDate2Access = "#" & sAusgabe & "#"
     End Function
     ''' <summary>
@@ -450,7 +450,7 @@ Public Class Basics
         ' its language setting.
         CDate2ISO = Format(Year(tDate), "0000").ToString +
         Format(Month(tDate), "00").ToString +
-        Format(Day(tDate), "00").ToString
+        Format(DateAndTime.Day(tDate), "00").ToString
         If bTime = True Then
             CDate2ISO &=
             " " & Format(tDate.Hour, "00") &
@@ -475,7 +475,7 @@ Public Class Basics
 
         CDate2ISO = Year(tDate).ToString + "-" +
         Format(Month(tDate), "00").ToString + "-" +
-        Format(Day(tDate), "00").ToString
+        Format(DateAndTime.Day(tDate), "00").ToString
 
         If bTime = True Then
             CDate2ISO &= " " & Format(tDate.Hour, "00") &

@@ -56,3 +56,52 @@ Public Structure udtEnum
     Public Name As String
     Public Value As Integer
 End Structure
+
+''' <summary>
+''' For GetLastInputInfo: cbSize must hold the structure size (8), dwTime gets the tick count of
+''' the last input.
+''' </summary>
+<Runtime.InteropServices.StructLayout(Runtime.InteropServices.LayoutKind.Sequential)>
+Public Structure LASTINPUTINFO
+    Public cbSize As Integer
+    Public dwTime As Integer
+End Structure
+
+''' <summary>
+''' setupapi structures of the SetupDi declares in Basics. cbSize must hold the structure size.
+''' </summary>
+<Runtime.InteropServices.StructLayout(Runtime.InteropServices.LayoutKind.Sequential)>
+Public Structure SP_DEVICE_INTERFACE_DATA
+    Public cbSize As Integer
+    Public InterfaceClassGuid As Guid
+    Public Flags As Integer
+    Public Reserved As IntPtr
+End Structure
+
+<Runtime.InteropServices.StructLayout(Runtime.InteropServices.LayoutKind.Sequential, CharSet:=Runtime.InteropServices.CharSet.Ansi)>
+Public Structure SP_DEVICE_INTERFACE_DETAIL_DATA
+    Public cbSize As Integer
+    <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.ByValTStr, SizeConst:=256)>
+    Public DevicePath As String
+End Structure
+
+<Runtime.InteropServices.StructLayout(Runtime.InteropServices.LayoutKind.Sequential)>
+Public Structure SP_DEVINFO_DATA
+    Public cbSize As Integer
+    Public ClassGuid As Guid
+    Public DevInst As Integer
+    Public Reserved As IntPtr
+End Structure
+
+''' <summary>
+''' Drive types as Windows' GetDriveType numbers them (DRIVE_UNKNOWN 0 … DRIVE_RAMDISK 6).
+''' </summary>
+Public Enum eDriveType
+    Unknown = 0
+    NoRootDir = 1
+    Removable = 2
+    Fixed = 3
+    Remote = 4
+    CDROM = 5
+    Ram = 6
+End Enum

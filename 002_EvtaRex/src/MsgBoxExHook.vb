@@ -160,3 +160,24 @@ Public Class MsgBoxExHook
     Private Delegate Function HookProc(ByVal nCode As Integer, _
             ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
 End Class
+
+''' <summary>
+''' MessageBox centred over its parent by MsgBoxExHook. Where the hook can't be set (no Windows
+''' API), the box is shown uncentred.
+''' </summary>
+Public Class MessageBoxEx
+    Public Shared Function Show(ByVal sText As String, Optional ByVal sCaption As String = "", _
+            Optional ByVal eButtons As MessageBoxButtons = MessageBoxButtons.OK, _
+            Optional ByVal eIcon As MessageBoxIcon = MessageBoxIcon.None) As DialogResult
+        Dim oHook As New MsgBoxExHook
+        Try
+            oHook.HookDialog()
+        Catch ex As Exception
+        End Try
+        Show = MessageBox.Show(sText, sCaption, eButtons, eIcon)
+        Try
+            oHook.UnHookDialog()
+        Catch ex As Exception
+        End Try
+    End Function
+End Class

@@ -37,11 +37,7 @@ Public Class frmRegister
     ''' 18. Any other length is returned unchanged.
     ''' </summary>
     Private Function StripClientkeyDelimiter(ByVal sKey As String) As String
-        If Len(sKey) = 23 Then
-            Return Mid(sKey, 1, 5) & Mid(sKey, 7, 5) & Mid(sKey, 13, 5) & Mid(sKey, 19, 5)
-        Else
-            Return sKey
-        End If
+        Return clsCrypting.RemoveKeyDelimiter(sKey)
     End Function
 
     Private Sub Register()
@@ -246,8 +242,8 @@ Public Class frmRegister
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
         Me.StartPosition = FormStartPosition.CenterScreen
-        Me.Left = (Screen.PrimaryScreen.WorkingArea.Width - Me.Width) / 2
-        Me.Top = (Screen.PrimaryScreen.WorkingArea.Height - Me.Height) / 2
+        Me.Left = (Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width - Me.Width) / 2
+        Me.Top = (Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height - Me.Height) / 2
     End Sub
 
 End Class
