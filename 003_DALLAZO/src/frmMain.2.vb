@@ -267,7 +267,8 @@ Partial Public Class frmMain
                     .ConnectTimeout = EvtaRex.Basics.Setting.DBTimeOut
                 End With
                 Try
-                    If cnIRIS.State = ConnectionState.Open Then cnIRIS.Close()
+                    ' After a failed open cnIRIS is Nothing, and a later open starts anew.
+                    If Not IsNothing(cnIRIS) AndAlso cnIRIS.State = ConnectionState.Open Then cnIRIS.Close()
                     cnIRIS = New SqlConnection(con.ConnectionString)
                     cnIRIS.Open()
                 Catch ex As Exception
@@ -717,6 +718,238 @@ Partial Public Class frmMain
         ShowAssigned()
         ShowDosimeterNr()
         ShowResults()
+    End Sub
+
+    Private Sub ShowAssigned()
+        If Not DosiCon.DBConnected Then Exit Sub
+
+        Dim lCompanyKey As Long = 0
+        Dim lDosimeterType As Long = 0
+        Dim lCol As Integer
+        Dim oData As DataTable
+
+        ' A ticked "alle ..." box drops its filter, which GetTableAssigned reads from a 0.
+        If Not chkAllBN.Checked And Not IsNothing(cmbCompanyAvailable.SelectedItem) Then
+            lCompanyKey = CType(CType(cmbCompanyAvailable.SelectedItem, DataRowView)("CompanyKey"), Long)
+        End If
+        If Not chkAllTypes.Checked And Not IsNothing(cmbDosimeterAvailable.SelectedItem) Then
+            lDosimeterType = CType(CType(cmbDosimeterAvailable.SelectedItem, DataRowView)("DosimeterType"), Long)
+        End If
+
+        oData = DosiCon.GetTableAssigned(lCompanyKey, lDosimeterType)
+        dgvAssigned.DataSource = Nothing
+        dgvAssigned.Columns.Clear()
+        dgvAssigned.DataSource = oData
+        If IsNothing(oData) Then Exit Sub
+
+        ' The upload state is shown as a button, whose click (dgvAssigned_CellContentClick) shows
+        ' the service's messages for the dosimeter.
+        lCol = FindDataGridViewColByName(dgvAssigned, "Uploaded")
+        If lCol > -1 Then
+            dgvAssigned.Columns.RemoveAt(lCol)
+            dgvAssigned.Columns.Insert(lCol, New DataGridViewButtonColumn With {
+                .Name = "Uploaded", .DataPropertyName = "Uploaded", .HeaderText = "Uploaded"})
+        End If
+
+        lblAssigned.Text = oData.Rows.Count.ToString & " von " & DosiCon.GetTableAssigned(0, 0).Rows.Count.ToString
+        lblUploadAssigned.Text = "Stand: " & DosiCon.GetLastDownUpLoad(1, False).ToString
+    End Sub
+
+    Private Sub ShowAvailable()
+        If Not DosiCon.DBConnected Then Exit Sub
+
+        dgvAvailable.DataSource = Nothing
+        ' GetTableAvailable always filters on both, so the list stays empty until a company and a
+        ' dosimeter type are chosen.
+        If Not IsNothing(cmbCompanyAvailable.SelectedItem) And Not IsNothing(cmbDosimeterAvailable.SelectedItem) Then
+            dgvAvailable.DataSource = DosiCon.GetTableAvailable(
+                CType(CType(cmbCompanyAvailable.SelectedItem, DataRowView)("CompanyKey"), Long),
+                CType(CType(cmbDosimeterAvailable.SelectedItem, DataRowView)("DosimeterType"), Long))
+        End If
+
+        SetTabCaption(tabAvailable, dgvAvailable.Rows.Count)
+        lblDownloadAvailable.Text = lblDownloadAvailable.Tag & " " & DosiCon.GetLastDownUpLoad(1, True).ToString
+    End Sub
+
+    Private Sub ShowCompanyAddresses()
+        dgvCompanyAddress.DataSource = Nothing
+        lblCompanyName.Text = ""
+        If IsNothing(dgvCompanys.CurrentRow) Then Exit Sub
+
+        With dgvCompanys.CurrentRow
+            lblCompanyName.Text = CNull2Str(.Cells("Name").Value)
+            dgvCompanyAddress.DataSource = DosiCon.GetTableCompanyAddresses(CNull2Int32(.Cells("CompanyID").Value))
+        End With
+    End Sub
+
+    Private Sub ShowCompanys()
+        If Not DosiCon.DBConnected Then Exit Sub
+
+        dgvCompanys.DataSource = DosiCon.GetTableCompany
+        SetTabCaption(tabCompany, dgvCompanys.Rows.Count)
+        ShowCompanyAddresses()
+    End Sub
+
+    Private Sub ShowDosimeterNr()
+        Dim oGrid As DataGridView = dgvAvailable
+
+        ' The dosimeter comes from the grid that has the focus, else from the available list.
+        If GetDosimeterGrid() = "dgvassigned" Then oGrid = dgvAssigned
+
+        lblDosimeterNr.Text = ""
+        lblDosimeterNr.Tag = 0
+        If IsNothing(oGrid.CurrentRow) Then Exit Sub
+
+        ' AssignDosimeter reads the local DosimeterID from the Tag.
+        lblDosimeterNr.Text = CNull2Str(oGrid.CurrentRow.Cells("awstDosimeterNumber").Value)
+        lblDosimeterNr.Tag = CNull2Int32(oGrid.CurrentRow.Cells("DosimeterID").Value)
+    End Sub
+
+    Private Sub ShowEmployees()
+        If Not DosiCon.DBConnected Then Exit Sub
+
+        ' With the box ticked, persons no longer monitored are listed too. The CellFormatting
+        ' handler greys them, keyed on the column index kept in lColMonitored.
+        dgvEmployees.DataSource = DosiCon.GetTableEmployee(chkNotMonitored.Checked)
+        lColMonitored = FindDataGridViewColByName(dgvEmployees, "CurrentlyMonitored")
+
+        SetTabCaption(tabEmployee, dgvEmployees.Rows.Count)
+        lblDownloadEmployees.Text = lblDownloadEmployees.Tag & " " & DosiCon.GetLastDownUpLoad(0, True).ToString
+    End Sub
+
+    Private Sub ShowHideLoad(ByVal bShow As Boolean)
+        ' While a load runs, the tabs are locked, the wait cursor shows and the status bar's
+        ' progress starts from 0. The loads call DoEvents, which would otherwise let a click start
+        ' a second one.
+        tabMain.Enabled = Not bShow
+        sbrMain.Panels(0).ProgressBarInfo.Value = 0
+        Me.Cursor = IIf(bShow, Cursors.WaitCursor, Cursors.Default)
+        System.Windows.Forms.Application.DoEvents()
+    End Sub
+
+    Private Sub ShowResults()
+        If Not DosiCon.DBConnected Then Exit Sub
+
+        Dim lCompanyID As Long = 0
+
+        ' The company comes from the combo; the person and the wearing dates from the filter.
+        If Not IsNothing(cmbCompanyResults.SelectedItem) Then
+            lCompanyID = DosiCon.GetCompanyID(CType(CType(cmbCompanyResults.SelectedItem, DataRowView)("CompanyKey"), Long))
+        End If
+
+        With cBRABEZAFilter
+            dgvResults.DataSource = DosiCon.GetTableResults(lCompanyID, .ResultStartDate, .ResultEndDate, .EmployeeID)
+            lblResultFilter.Text = .EmployeeName & "   " & .ResultStartDate.ToShortDateString & " - " & .ResultEndDate.ToShortDateString
+        End With
+
+        SetTabCaption(tabResult, dgvResults.Rows.Count)
+        lblDownloadResults.Text = lblDownloadResults.Tag & " " & DosiCon.GetLastDownUpLoad(2, True).ToString
+    End Sub
+
+    Private Sub UploadAssigned()
+        If Not Connected() Then Exit Sub
+
+        Dim lAccepted, lRefused As Long
+        Dim sMsg As String
+        Dim oData As DataTable
+        Dim oAssignment As assignmentDTO
+        Dim oList As New List(Of assignmentDTO)
+        Dim oReply() As assignmentResponse
+
+        ' Every local assignment of a dosimeter not reported lost goes to the service in one list.
+        oData = FillTable(DosiCon.Conn, "select DosimeterID from AssignmentDTO where DosimeterID not in (select DosimeterID from LostDosimeterDTO)")
+        If IsNothing(oData) Then Exit Sub
+        For Each oRow As DataRow In oData.Rows
+            oAssignment = DosiCon.GetAssignmentDTO(CNull2Int32(oRow("DosimeterID")))
+            If Not IsNothing(oAssignment) Then oList.Add(oAssignment)
+        Next
+        If oList.Count = 0 Then
+            MessageBoxEx.Show("Es gibt keine lokalen Zuordnungen.", "Upload")
+            Exit Sub
+        End If
+
+        Try
+            ShowHideLoad(True)
+            AddToText("Upload Zuordnungen ... ", False)
+            oReply = DosiCon.Client.assignDosimetersInList(oList.ToArray)
+
+            ' Each answer is logged. WriteAssignmentLog keeps the refusals, whose messages the
+            ' button column of dgvAssigned shows.
+            For Each oResponse As assignmentResponse In oReply
+                If oResponse.result = responseResult.SUCCESS Then
+                    lAccepted += 1
+                Else
+                    lRefused += 1
+                End If
+                If DosiCon.WriteAssignmentLog(oResponse) = -1 Then AddToText(DosiCon.Msg, False)
+            Next
+            AddToText(lAccepted.ToString & " übernommen, " & lRefused.ToString & " abgelehnt", True)
+
+            ' Assignments the service has taken leave the local table.
+            DosiCon.ClearTableAssigned()
+            DosiCon.WriteLastDownUpLoad(1, False)
+        Catch ex As Exception
+            sMsg = "UploadAssigned Fehler: " & ex.Message
+            AddToText(sMsg, True)
+            WriteProtocol(sMsg)
+            MessageBoxEx.Show(ex.Message, "Fehler beim Upload")
+        Finally
+            ShowHideLoad(False)
+        End Try
+
+        ' The download shows the dosimeters as the service now has them, and the assigned list.
+        ReadAvailableDosimeter()
+    End Sub
+
+    Private Sub WriteCompany2IRIS()
+        If Not bIRISConnected Or Not DosiCon.DBConnected Then Exit Sub
+
+        Dim lNr As Long
+        Dim sNumber As String
+        Dim oData As DataTable
+        Dim oCmd As SqlCommand
+
+        oData = FillTable(DosiCon.Conn, "select ID, awstCompanyNumber from CompanyIdentifier")
+        If IsNothing(oData) Then Exit Sub
+
+        ' IRIS knows each company as a row of MSNummer for measuring office 1, numbered without
+        ' the "BN" prefix (as GetIRISID2CompanyNumber looks it up) and linked to the local company
+        ' by DosiConID (as WriteMANummer2IRIS and frmPerson look it up).
+        For Each oRow As DataRow In oData.Rows
+            sNumber = Replace(UCase(CNull2Str(oRow("awstCompanyNumber"))), "BN", "")
+            If IsNumeric(sNumber) Then
+                oCmd = New SqlCommand("select Nr from MSNummer where MSNr = 1 and convert(int, Nummer) = @Nummer", cnIRIS)
+                Try
+                    oCmd.Parameters.AddWithValue("@Nummer", Convert.ToInt32(sNumber))
+                    lNr = CNull2Int64(oCmd.ExecuteScalar)
+                    oCmd.Parameters.Clear()
+                    If lNr > 0 Then
+                        oCmd.CommandText = "update MSNummer set DosiConID = @DosiConID where Nr = @Nr"
+                        oCmd.Parameters.AddWithValue("@Nr", lNr)
+                    Else
+                        oCmd.CommandText = "insert into MSNummer (MSNr, Nummer, DosiConID) values (1, @Nummer, @DosiConID)"
+                        oCmd.Parameters.AddWithValue("@Nummer", sNumber)
+                    End If
+                    oCmd.Parameters.AddWithValue("@DosiConID", CNull2Int32(oRow("ID")))
+                    oCmd.ExecuteNonQuery()
+                Catch ex As Exception
+                    WriteProtocol("WriteCompany2IRIS " & sNumber & ": " & ex.Message)
+                Finally
+                    oCmd.Dispose()
+                End Try
+            End If
+        Next
+    End Sub
+
+    Private Sub WriteINI()
+        Dim ini As New IniFile(EvtaRex.Basics.Setting.IniFile)
+
+        ' The companies chosen last are restored on the next start by ReadIni and SetLastCompany.
+        If Not IsNothing(cmbCompanyAvailable.SelectedValue) Then lLastCompanyAvailable = cmbCompanyAvailable.SelectedValue
+        If Not IsNothing(cmbCompanyResults.SelectedValue) Then lLastCompanyResults = cmbCompanyResults.SelectedValue
+
+        ini.IniWriteString("Options", "LastCompanyAvailable", lLastCompanyAvailable.ToString)
+        ini.IniWriteString("Options", "LastCompanyResults", lLastCompanyResults.ToString)
     End Sub
 
 End Class

@@ -160,6 +160,15 @@ Partial Public Class frmMain
         End If
     End Function
 
+    ''' <summary>
+    ''' Schreibt eine Zeile mit Zeitstempel in die Protokolldatei
+    ''' </summary>
+    Private Sub WriteProtocol(ByVal sText As String)
+        ' The file is the INI entry Options/DebugFile; without one nothing is written.
+        If Len(sDebugFile) = 0 Then Exit Sub
+        WriteStreamToFile(sDebugFile, Now.ToString & vbTab & sText & vbNewLine)
+    End Sub
+
 #End Region
 
     Private Sub btnAbout_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAbout.Click

@@ -532,7 +532,7 @@ Partial Public Class frmMain
             StartPosition = FormStartPosition.Manual
             ' Indexing AllScreens throws when the saved screen number no longer exists, and the
             ' Catch then centres the window.
-            Dim oScreen As Screen = Screen.AllScreens(CInt(My.Settings.lScreenNr))
+            Dim oScreen As Screen = Windows.Forms.Screen.AllScreens(CInt(My.Settings.lScreenNr))
             Location = New Point(CInt(My.Settings.lScreenLeft), CInt(My.Settings.lScreenTop))
             Height = CInt(My.Settings.lScreenHeight)
             Width = CInt(My.Settings.lScreenWidth)
@@ -544,6 +544,14 @@ Partial Public Class frmMain
         ' Changing this value raises CheckedChanged, which reloads the employee list.
         chkNotMonitored.Checked = True
 
+    End Sub
+
+    Private Sub frmMain_ProgressBar(ByVal lStatus As Long) Handles Me.ProgressBar
+        ' DeletePersons' progress goes to the status bar as the downloads' does in
+        ' DosiConLoadProgress; values above 100 are dropped.
+        If lStatus > 100 Then Exit Sub
+        sbrMain.Panels(0).ProgressBarInfo.Value = lStatus
+        System.Windows.Forms.Application.DoEvents()
     End Sub
 
     Private Sub frmMain_Shown(sender As Object, e As EventArgs) Handles Me.Shown

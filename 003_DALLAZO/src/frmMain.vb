@@ -27,6 +27,12 @@ Partial Public Class frmMain
     Private lLastCompanyResults As Long
     Public lMAUpDownDelay As Long
 
+    ' Starts as an unopened connection so that DatabaseOpen can read its State before the first
+    ' open.
+    Public cnIRIS As New SqlConnection
+    Private sURL As String
+    Private sVersion As String
+
     Public cIRISSetting As EvtaRex.udtDefaults
     Public WithEvents DosiCon As New clsDosiCon
     Public cBRABEZAFilter As New clsDosiConFilter
