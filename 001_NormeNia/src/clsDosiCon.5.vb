@@ -127,6 +127,7 @@ Partial Public Class clsDosiCon
             If ar.result = DosiCon.responseResult.SUCCESS Then
                 Return 0
             End If
+            lRes = ar.result
 
             'Check if log record exists
             If lLogsID <= 0 Then

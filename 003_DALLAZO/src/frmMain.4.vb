@@ -232,7 +232,7 @@ Partial Public Class frmMain
             Dim frmVote As New frmVotePerson(cnIRIS, False)
 
             With frmVote
-                .CompanyID = DosiCon.GetCompanyID(lCompanyKey)
+                .CompanyID = DosiCon.GetIRISID2CompanyNumber(cnIRIS, DosiCon.GetCompanyNumber(lCompanyKey))
                 .ShowMode = 3
                 .StartPosition = FormStartPosition.CenterParent
                 eResult = frmVote.ShowDialog()
