@@ -712,7 +712,7 @@ Partial Class frmMain
         Me.sbrMain.Location = New System.Drawing.Point(0, 598)
         Me.sbrMain.Name = "sbrMain"
         StatusPanel1.SizingMode = Infragistics.Win.UltraWinStatusBar.PanelSizingMode.Spring
-        StatusPanel1.Style = Infragistics.Win.UltraWinStatusBar.PanelStyle.Date
+        StatusPanel1.Style = Infragistics.Win.UltraWinStatusBar.PanelStyle.Progress
         Me.sbrMain.Panels.AddRange(New Infragistics.Win.UltraWinStatusBar.UltraStatusPanel() {StatusPanel1})
         Me.sbrMain.Size = New System.Drawing.Size(1188, 23)
         Me.sbrMain.TabIndex = 28
