@@ -124,7 +124,9 @@ Public Module TestEnv
     Public Function NewMain(Optional sPassword As String = Password) As DALLAZO.frmMain
         NewSetup(sPassword)
         Dim f As New DALLAZO.frmMain
-        f.Show()
+        ' Its handle, not Show: Shown would run the start with the licence check that ends an unlicensed run.
+        f.CreateControl()
+        Dim h As IntPtr = f.Handle
         Invoke(f, "AppStart")
         Return f
     End Function
@@ -164,9 +166,11 @@ Public Module TestEnv
                                    known.Add(f)
                                    If f.GetType().Name = "MessageBoxForm" Then
                                        seen.Add(String.Join(" ", AllTexts(f)))
+                                       Console.Error.WriteLine("DBG msg: " & seen.Last())
                                        f.DialogResult = If(onDialog Is Nothing, DialogResult.OK, DialogResult.OK)
                                        If onDialog IsNot Nothing Then onDialog(f) Else f.Close()
                                    ElseIf onDialog IsNot Nothing Then
+                                       Console.Error.WriteLine("DBG dlg: " & f.GetType().Name)
                                        onDialog(f)
                                    Else
                                        f.DialogResult = DialogResult.Cancel
