@@ -10,7 +10,7 @@ Imports EvtaRex
 
 Public Module TestEnv
     Public ReadOnly Bin As String = Path.GetDirectoryName(GetType(TestEnv).Assembly.Location)
-    Public ReadOnly Root As String = Path.GetFullPath(Path.Combine(Bin, "..", ".."))
+    Public ReadOnly Root As String = If(Environment.GetEnvironmentVariable("DALLAZO_ROOT"), Path.GetFullPath(Path.Combine(Bin, "..", "..")))
     Public ReadOnly Data As String = Path.Combine(Path.GetTempPath(), "dallazo-tests-" & Process.GetCurrentProcess().Id)
     Public Const User As String = "demo"
     Public Const Password As String = "demo"
@@ -53,7 +53,13 @@ Public Module TestEnv
         l.Stop()
         Dim p As Process = Process.Start(New ProcessStartInfo("mono", """" & sExe & """ " & lPort & " """ & sArg & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         mProcs.Add(p)
-        If mProcs.Count = 1 Then AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() mProcs.ForEach(Sub(x) If Not x.HasExited Then x.Kill())
+        If mProcs.Count = 1 Then AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+                                                                                     mProcs.ForEach(Sub(x) If Not x.HasExited Then x.Kill())
+                                                                                     Try
+                                                                                         Directory.Delete(Data, True)
+                                                                                     Catch ex As IOException
+                                                                                     End Try
+                                                                                 End Sub
         For i As Integer = 1 To 100
             Try
                 Using c As New TcpClient("127.0.0.1", lPort)
@@ -166,11 +172,9 @@ Public Module TestEnv
                                    known.Add(f)
                                    If f.GetType().Name = "MessageBoxForm" Then
                                        seen.Add(String.Join(" ", AllTexts(f)))
-                                       Console.Error.WriteLine("DBG msg: " & seen.Last())
                                        f.DialogResult = If(onDialog Is Nothing, DialogResult.OK, DialogResult.OK)
                                        If onDialog IsNot Nothing Then onDialog(f) Else f.Close()
                                    ElseIf onDialog IsNot Nothing Then
-                                       Console.Error.WriteLine("DBG dlg: " & f.GetType().Name)
                                        onDialog(f)
                                    Else
                                        f.DialogResult = DialogResult.Cancel
