@@ -557,7 +557,7 @@ Public Class clsPerson
         m_DoseDay = GetDoseSum(con, tVon, tBis, 0)
         ' The week starts on the Monday of the current week and spans 7 days. For example,
         ' Wednesday (DayOfWeek 3) moves back 2 days.
-        tVon = DateAdd(DateInterval.Day, -CInt(Now.DayOfWeek) + 1, Now)
+        tVon = DateAdd(DateInterval.Day, -((CInt(Now.DayOfWeek) + 6) Mod 7), Now)
         tBis = DateAdd(DateInterval.Day, 6, tVon)
         m_DoseWeek = GetDoseSum(con, tVon, tBis, 0)
         tVon = Date.Today

@@ -25,6 +25,7 @@ Public NotInheritable Class clsSqlExtensions
         Cursor.Current = Cursors.WaitCursor
         Application.DoEvents()
         InnerConn = OuterConn
+        bConnected = False
         ' this will start the connection up on a background thread
         ' so we don't hang the app's execution
         Dim ConnectionThread As New Thread(AddressOf ThreadOpenInnerConn)
