@@ -157,7 +157,7 @@ Partial Public Class clsDosiCon
             "left join eRadProtArea ePA on P.RadProtArea = ePA.Nr " & _
             "left join eRadiationCodeE eRE on C.RadiationCodeE = eRE.Nr " & _
             "left join eRadiationCodeN eRN on C.RadiationCodeN = eRN.Nr " & _
-            "left join eRadiationCodeN eRX on C.RadiationCodeX = eRX.Nr"
+            "left join eRadiationCodeX eRX on C.RadiationCodeX = eRX.Nr"
 
         ' By default only currently monitored persons are returned.
         If bIncludeInactiv = False Then sql &= AddWhereAnd(sql) & " P.CurrentlyMonitored = 1"
