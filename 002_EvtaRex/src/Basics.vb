@@ -1904,10 +1904,9 @@ Public Class Basics
     '''</summary>
     Public Shared Function GetWindowsVersion() As String
         Dim sSubKey As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\"
-        ' ProductName missing gives "?". A missing key throws because OpenSubKey then returns
-        ' Nothing.
+        ' A missing key or ProductName gives "?".
         Using oKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(sSubKey)
-            GetWindowsVersion = CStr(oKey.GetValue("ProductName", "?"))
+            GetWindowsVersion = If(oKey Is Nothing, "?", CStr(oKey.GetValue("ProductName", "?")))
         End Using
     End Function
     ''' <summary>

@@ -141,11 +141,11 @@ Public Class frmInit
 			.DataSource = oData
 			.DisplayMember = "Name"
 			.ValueMember = "Nr"
-			.SelectedValue = mBRABEZA.URLType
+			.SelectedValue = CInt(mBRABEZA.URLType)
 			' Outside developer mode the environment is always forced to Productive and locked, so
 			' Save always stores Productive there.
 			If Not EvtaRex.Basics.Setting.DevMode Then
-				.SelectedValue = NormeNia.clsDosiCon.ClientMode.Prod
+				.SelectedValue = CInt(NormeNia.clsDosiCon.ClientMode.Prod)
 				.Enabled = False
 			End If
 		End With

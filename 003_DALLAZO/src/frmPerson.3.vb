@@ -153,7 +153,7 @@ Partial Public Class frmPerson
 
       dto = _dosimeterConnection.GetIRISEinstufung(cnIRIS, _irisPersonNumber)
 
-      If IsNothing(dto.contextData) Then
+      If Not IsNothing(dto) AndAlso IsNothing(dto.contextData) Then
         If Not IsNothing(dtoBRABEZA.contextData) Then
           dto.personData.jobClassificationSpecified = dtoBRABEZA.personData.jobClassificationSpecified
           If dto.personData.jobClassificationSpecified Then
