@@ -137,6 +137,7 @@ Public Class DallazoPersonTests
         Dim lKey As Integer = CInt(Current(f, "EmployeeKey"))
         Assert.Equal("Lena", Employee(f, lKey).personData.firstName)
         Assert.Equal(1, Exec(f.cnIRIS, "select count(*) from P2MS where PNr = @p and DosiConEmployeeKey = @k", "@p", lPNr, "@k", lKey))
+        Assert.Equal(lPNr, CInt(Current(f, "IRISID")))
     End Sub
 
     <Fact>

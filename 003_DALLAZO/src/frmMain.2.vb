@@ -812,6 +812,8 @@ Partial Public Class frmMain
         ' handler greys them, keyed on the column index kept in lColMonitored.
         dgvEmployees.DataSource = DosiCon.GetTableEmployee(chkNotMonitored.Checked)
         lColMonitored = FindDataGridViewColByName(dgvEmployees, "CurrentlyMonitored")
+        ' Persons whose employee number IRIS knows get their IRIS ID, then show it.
+        If WriteIRISID2Employee() > 0 Then dgvEmployees.DataSource = DosiCon.GetTableEmployee(chkNotMonitored.Checked)
 
         SetTabCaption(tabEmployee, dgvEmployees.Rows.Count)
         lblDownloadEmployees.Text = lblDownloadEmployees.Tag & " " & DosiCon.GetLastDownUpLoad(0, True).ToString
