@@ -3,7 +3,6 @@
 ''' </summary>
 Public Class clsScreenSaverInfo
     Private Const SPI_GETSCREENSAVETIMEOUT As Int32 = 14
-    Private Declare Function SystemParametersInfo Lib "user32" Alias "SystemParametersInfoA" (ByVal uAction As Int32, ByVal uParam As Int32, ByRef lpvParam As Int32, ByVal fuWinIni As Int32) As Int32
 
     ''' <summary>
     ''' Seconds without input before the screen saver starts; 0 when Windows gives none.

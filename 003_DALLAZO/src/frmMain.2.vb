@@ -363,7 +363,7 @@ Partial Public Class frmMain
         SleepAWhile(50)
     End Sub
 
-    Private Sub DosiConLoadProgress(ByVal lPercent As Long) Handles DosiCon.Progress
+    Private Sub DosiConLoadProgress(ByVal lPercent As Long) Handles DosiCon.Progress, Me.ProgressBar
         ' Values above 100 are dropped before they reach the status bar.
         If lPercent > 100 Then Exit Sub
         sbrMain.Panels(0).ProgressBarInfo.Value = lPercent
@@ -915,16 +915,14 @@ Partial Public Class frmMain
         If IsNothing(oData) Then Exit Sub
 
         ' IRIS knows each company as a row of MSNummer for measuring office 1, numbered without
-        ' the "BN" prefix (as GetIRISID2CompanyNumber looks it up) and linked to the local company
-        ' by DosiConID (as WriteMANummer2IRIS and frmPerson look it up).
+        ' the "BN" prefix (found by GetIRISID2CompanyNumber) and linked to the local company by
+        ' DosiConID (as WriteMANummer2IRIS and frmPerson look it up).
         For Each oRow As DataRow In oData.Rows
             sNumber = Replace(UCase(CNull2Str(oRow("awstCompanyNumber"))), "BN", "")
             If IsNumeric(sNumber) Then
-                oCmd = New SqlCommand("select Nr from MSNummer where MSNr = 1 and convert(int, Nummer) = @Nummer", cnIRIS)
+                lNr = DosiCon.GetIRISID2CompanyNumber(cnIRIS, sNumber)
+                oCmd = New SqlCommand("", cnIRIS)
                 Try
-                    oCmd.Parameters.AddWithValue("@Nummer", Convert.ToInt32(sNumber))
-                    lNr = CNull2Int64(oCmd.ExecuteScalar)
-                    oCmd.Parameters.Clear()
                     If lNr > 0 Then
                         oCmd.CommandText = "update MSNummer set DosiConID = @DosiConID where Nr = @Nr"
                         oCmd.Parameters.AddWithValue("@Nr", lNr)

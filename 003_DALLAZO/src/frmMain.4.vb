@@ -546,14 +546,6 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub frmMain_ProgressBar(ByVal lStatus As Long) Handles Me.ProgressBar
-        ' DeletePersons' progress goes to the status bar as the downloads' does in
-        ' DosiConLoadProgress; values above 100 are dropped.
-        If lStatus > 100 Then Exit Sub
-        sbrMain.Panels(0).ProgressBarInfo.Value = lStatus
-        System.Windows.Forms.Application.DoEvents()
-    End Sub
-
     Private Sub frmMain_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
         Dim sMsg As String
