@@ -377,19 +377,21 @@ Public Class LicenceTests
                     Sub() lic.RegisterLicense(False),
                     Sub(d)
                         If TypeOf d IsNot frmRegister Then d.Close() : Return
-                        d.BeginInvoke(Sub()
-                                          Do Until CType(Field(d, "tmrCheckKey"), Timer).Enabled
-                                              Application.DoEvents()
-                                          Loop
-                                          Dim keys() As String = {"ABCDE", "FGHIJ", "KLMNO", "PQRS"}
-                                          For i As Integer = 0 To 3
-                                              Ctl(d, "txtKey" & "ABCD"(i)).Text = keys(i)
-                                          Next
-                                          Invoke(d, "btnRegister_Click", d, EventArgs.Empty)
-                                          Ctl(d, "txtKeyD").Text = "PQRST"
-                                          Invoke(d, "btnRegister_Click", d, EventArgs.Empty)
-                                          d.DialogResult = DialogResult.Cancel
-                                      End Sub)
+                        ' Polled, not waited for: the dialog's Shown handler runs DoEvents before it starts its timer.
+                        Dim t As New Timer With {.Interval = 50}
+                        AddHandler t.Tick, Sub()
+                                               If Not CType(Field(d, "tmrCheckKey"), Timer).Enabled Then Return
+                                               t.Stop()
+                                               Dim keys() As String = {"ABCDE", "FGHIJ", "KLMNO", "PQRS"}
+                                               For i As Integer = 0 To 3
+                                                   Ctl(d, "txtKey" & "ABCD"(i)).Text = keys(i)
+                                               Next
+                                               Invoke(d, "btnRegister_Click", d, EventArgs.Empty)
+                                               Ctl(d, "txtKeyD").Text = "PQRST"
+                                               Invoke(d, "btnRegister_Click", d, EventArgs.Empty)
+                                               d.DialogResult = DialogResult.Cancel
+                                           End Sub
+                        t.Start()
                     End Sub)
                 Assert.Equal(2, msgs.Count)
                 Assert.StartsWith("Registrieren nicht möglich", msgs(0))
