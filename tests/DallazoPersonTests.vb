@@ -124,20 +124,33 @@ Public Class DallazoPersonTests
     <Fact>
     Public Sub CreateAPersonFromIRIS()
         Dim f As DALLAZO.frmMain = NewMain()
-        Dim lPNr As Integer = NewIRISPerson(f, "Neumann", "Lena", "K11", #1/1/1990#, "10002")
         CType(Field(f, "chkNotMonitored"), CheckBox).Checked = True
-        Dim msgs As List(Of String) = WithDialogs(Sub() Click(f, "btnPerson_Click", "btnPersonNew"), Answer(Sub(d)
-                                                                                                               If d.Name = "frmVoteCompany" Then Ctl(d, "cmbCompany").Text = "Radiologische Praxis am Markt"
-                                                                                                               Press(d, "btnOK")
-                                                                                                           End Sub))
-        Assert.Empty(Stuck)
-        Assert.Equal({"frmVoteCompany", "frmVotePerson", "frmPerson"}, Seen.Where(Function(d) d.Name <> "").Select(Function(d) d.Name))
-        Assert.Equal("Neumann", Current(f, "Lastname"))
-        Assert.Equal("10002", Current(f, "awstCompanyNumber"))
-        Dim lKey As Integer = CInt(Current(f, "EmployeeKey"))
-        Assert.Equal("Lena", Employee(f, lKey).personData.firstName)
-        Assert.Equal(1, Exec(f.cnIRIS, "select count(*) from P2MS where PNr = @p and DosiConEmployeeKey = @k", "@p", lPNr, "@k", lKey))
-        Assert.Equal(lPNr, CInt(Current(f, "IRISID")))
+        ' Vogel has no classification in IRIS (no Einstufung row): the user completes it in frmPerson.
+        For Each sName As String In {"Neumann", "Vogel"}
+            Dim lPNr As Integer = NewIRISPerson(f, sName, "Lena", "K11", #1/1/1990#, "10002")
+            If sName = "Vogel" Then Exec(f.cnIRIS, "delete from Einstufung where Nr = (select EinstufungNr from Personen where Nr = @p)", "@p", lPNr)
+            Dim n As Integer = Seen.Count
+            WithDialogs(Sub() Click(f, "btnPerson_Click", "btnPersonNew"), Answer(Sub(d)
+                                                                                     If d.Name = "frmVoteCompany" Then Ctl(d, "cmbCompany").Text = "Radiologische Praxis am Markt"
+                                                                                     If d.Name = "frmVotePerson" Then CType(Ctl(d, "grdPersons"), DataGridView).CurrentCell = CType(Ctl(d, "grdPersons"), DataGridView).Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("Nr").Value = lPNr).Cells("Name")
+                                                                                     If d.Name = "frmPerson" AndAlso sName = "Vogel" Then
+                                                                                         Ctl(d, "cmbJob").Text = "K11"
+                                                                                         CObj(Ctl(d, "optMonitored")).CheckedIndex = 0
+                                                                                         CObj(Ctl(d, "optDosimeter")).CheckedIndex = 0
+                                                                                         CObj(Ctl(d, "optReactor")).CheckedIndex = 1
+                                                                                         CObj(Ctl(d, "optOpenNuc")).CheckedIndex = 1
+                                                                                     End If
+                                                                                     Press(d, "btnOK")
+                                                                                 End Sub))
+            Assert.Empty(Stuck)
+            Assert.Equal({"frmVoteCompany", "frmVotePerson", "frmPerson"}, Seen.Skip(n).Where(Function(d) d.Name <> "").Select(Function(d) d.Name))
+            Assert.Equal(sName, Current(f, "Lastname"))
+            Assert.Equal("10002", Current(f, "awstCompanyNumber"))
+            Dim lKey As Integer = CInt(Current(f, "EmployeeKey"))
+            Assert.Equal(sName, Employee(f, lKey).personData.lastName)
+            Assert.Equal(1, Exec(f.cnIRIS, "select count(*) from P2MS where PNr = @p and DosiConEmployeeKey = @k", "@p", lPNr, "@k", lKey))
+            Assert.Equal(lPNr, CInt(Current(f, "IRISID")))
+        Next
     End Sub
 
     <Fact>

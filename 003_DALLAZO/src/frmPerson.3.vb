@@ -154,7 +154,7 @@ Partial Public Class frmPerson
       dto = _dosimeterConnection.GetIRISEinstufung(cnIRIS, _irisPersonNumber)
 
       If Not IsNothing(dto) AndAlso IsNothing(dto.contextData) Then
-        If Not IsNothing(dtoBRABEZA.contextData) Then
+        If Not IsNothing(dtoBRABEZA) AndAlso Not IsNothing(dtoBRABEZA.contextData) Then
           dto.personData.jobClassificationSpecified = dtoBRABEZA.personData.jobClassificationSpecified
           If dto.personData.jobClassificationSpecified Then
             dto.personData.jobClassification = dtoBRABEZA.personData.jobClassification

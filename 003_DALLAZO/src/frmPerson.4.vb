@@ -43,6 +43,8 @@ Partial Public Class frmPerson
             optDosimeter.CheckedIndex = IIf(.assignOnShipment, 0, 1)
         End With
 
+        ' Without a classification in IRIS there is no context: its fields stay for the user to fill in.
+        If IsNothing(oEmployeeDTO.contextData) Then Exit Sub
         With oEmployeeDTO.contextData
             optOpenNuc.CheckedIndex = IIf(.openSubstance, 0, 1)
             cmbNuc1.Text = .nuclide1
