@@ -161,7 +161,7 @@ Public Class DallazoDosimeterTests
     Public Sub FilterResultsByPersonAndWearingStart()
         f = NewMain()
         Click("btnDownloadAll_Click", "btnDownloadAll")
-        Ctl(f, "cmbCompanyResults").Text = "10001"
+        Ctl(f, "cmbCompanyResults").Text = "10003"
         Click("btnFilterResults_Click", "btnFilterResults", Sub(d)
                                                                 Ctl(d, "dtpStart").Value = #11/1/2026#
                                                                 Ctl(d, "dtpEnd").Value = #11/30/2026#
@@ -171,6 +171,7 @@ Public Class DallazoDosimeterTests
                                                                 Ctl(d, "btnOK").PerformClick()
                                                             End Sub)
         Assert.Equal({"GD1000091"}, Column("dgvResults", "awstDosimeterNumber"))
+        Assert.Equal("10001", Ctl(f, "cmbCompanyResults").Text)
         Assert.StartsWith("Müller, Anna   " & #11/1/2026#.ToShortDateString, Ctl(f, "lblResultFilter").Text)
     End Sub
 

@@ -77,8 +77,9 @@ Public Class frmFilterResults
         End If
 
         With mFilter
-            .CompanyID = CInt(cmbCompany.SelectedValue)
             .EmployeeID = CInt(cmbPerson.SelectedValue)
+            ' A person chosen among all companies brings their own company.
+            .CompanyID = IIf(.EmployeeID > 0, CType(cmbPerson.SelectedItem, DataRowView)("CompanyID"), cmbCompany.SelectedValue)
             .EmployeeName = cmbPerson.Text
             .ResultStartDate = dtpStart.Value.Date
             .ResultEndDate = dtpEnd.Value.Date

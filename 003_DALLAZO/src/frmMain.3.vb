@@ -336,6 +336,8 @@ Partial Public Class frmMain
             DialogResult = .ShowDialog()
         End With
         If DialogResult = Windows.Forms.DialogResult.OK Then
+            ' The list shows the filter's company, so the tab's combo moves to it.
+            If cBRABEZAFilter.CompanyID > 0 Then cmbCompanyResults.SelectedValue = CLng(DosiCon.GetCompanyKey(cBRABEZAFilter.CompanyID))
             ShowResults()
         End If
     End Sub
