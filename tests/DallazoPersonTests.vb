@@ -65,6 +65,12 @@ Public Class DallazoPersonTests
                     "@n", sName, "@v", sFirst, "@o", "Bonn", "@d", "DE", "@s", "SSR" & sName, "@m", False, "@g", tBirth, "@e", lENr, "@c", sCompany)
     End Function
 
+    ''' <summary>Chooses the IRIS person of that Nr in frmVotePerson's list.</summary>
+    Private Shared Sub PickIRISPerson(d As Form, lPNr As Integer)
+        Dim g As DataGridView = Ctl(d, "grdPersons")
+        g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("Nr").Value = lPNr).Cells("Name")
+    End Sub
+
     Private Shared Function Current(f As DALLAZO.frmMain, sColumn As String) As Object
         Return Grid(f, "dgvEmployees").CurrentRow.Cells(sColumn).Value
     End Function
@@ -132,7 +138,7 @@ Public Class DallazoPersonTests
             Dim n As Integer = Seen.Count
             WithDialogs(Sub() Click(f, "btnPerson_Click", "btnPersonNew"), Answer(Sub(d)
                                                                                      If d.Name = "frmVoteCompany" Then Ctl(d, "cmbCompany").Text = "Radiologische Praxis am Markt"
-                                                                                     If d.Name = "frmVotePerson" Then CType(Ctl(d, "grdPersons"), DataGridView).CurrentCell = CType(Ctl(d, "grdPersons"), DataGridView).Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("Nr").Value = lPNr).Cells("Name")
+                                                                                     If d.Name = "frmVotePerson" Then PickIRISPerson(d, lPNr)
                                                                                      If d.Name = "frmPerson" AndAlso sName = "Vogel" Then
                                                                                          Ctl(d, "cmbJob").Text = "K11"
                                                                                          CObj(Ctl(d, "optMonitored")).CheckedIndex = 0
@@ -195,8 +201,7 @@ Public Class DallazoPersonTests
         Dim f As DALLAZO.frmMain = WithEmployee("MA1001")
         Dim lPNr As Integer = NewIRISPerson(f, "Müller", "Anna", "K12", #4/12/1978#)
         WithDialogs(Sub() Click(f, "btnIRISID_Click", "btnIRISID"), Answer(Sub(d)
-                                                                               Dim g As DataGridView = Ctl(d, "grdPersons")
-                                                                               g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("Nr").Value = lPNr).Cells("Name")
+                                                                               PickIRISPerson(d, lPNr)
                                                                                Press(d, "btnOK")
                                                                            End Sub))
         Assert.Equal(lPNr, Current(f, "IRISID"))
