@@ -81,7 +81,7 @@ Partial Public Class clsDosiCon
           lResultIdentifier = mustTestExist.dataList(i).resultIdentifier
           foundRow = m_resultDTOTable.Rows.Find(New Object() {lResultIdentifier})
           If Not (foundRow Is Nothing) Then
-            bAvailable = bAvailable
+            bAvailable = True
           End If
           If bAvailable = False Then
             lHit = WriteResultDTO(mustTestExist.dataList(i), lLocalResultID)
