@@ -432,7 +432,7 @@ Partial Public Class clsDosiCon
             cmd.CommandText = sCmd
 
             SetCmdParameter(cmd, "companyId", lLocalCompanyID, True)
-            SetCmdParameter(cmd, "addressType", oAddress.addressType, True)
+            SetCmdParameter(cmd, "addressType", lAddressType, True)
             SetCmdParameter(cmd, "nameLine1", oAddress.nameLine1, True)
             SetCmdParameter(cmd, "postalCode", oAddress.postalCode, True)
             SetCmdParameter(cmd, "city", oAddress.city, True)
