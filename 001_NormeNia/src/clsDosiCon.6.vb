@@ -119,7 +119,8 @@ Partial Public Class clsDosiCon
                        ") " &
                        "values " &
                        "( " &
-                       "@lastName, @firstname, @gender, @dateOfBirth, @nameOfBirth, @placeOfBirth, @radiationPassportNo, @currentlyMonitored, @jobClassification, @assignOnShipment, @companyDivison,@awstPersonID, @degree, @extPersonNumber, @ssrNummer, @Nationalitaet1, @Nationalitaet2, @RadProtArea, @lastSynchronized)"
+                       "@lastName, @firstname, @gender, @dateOfBirth, @nameOfBirth, @placeOfBirth, @radiationPassportNo, @currentlyMonitored, @jobClassification, @assignOnShipment, @companyDivison,@awstPersonID, @degree, @extPersonNumber, @ssrNummer, @Nationalitaet1, @Nationalitaet2, @RadProtArea, @lastSynchronized); " &
+                       "select cast(scope_identity() as int);"
             Else
                 ' update
                 m_Msg = "update"
@@ -161,14 +162,18 @@ Partial Public Class clsDosiCon
             SetCmdParameter(oCmd, "degree", pd.degree, True)
             SetCmdParameter(oCmd, "extPersonNumber", pd.extPersonNumber, True)
 
-            oCmd.ExecuteNonQuery()
+            If lLocalPersonID <= 0 Then
+                lLocalPersonID = CInt(oCmd.ExecuteScalar)
+            Else
+                oCmd.ExecuteNonQuery()
+            End If
 
             If lLocalPersonID <= 0 Then
 
                 ' nimm die neueste
                 sCmd = "select top 1 ID from EmployeePersonDTO order by LastSynchronized desc"
-                ' The new row's ID is read back as the highest ID in EmployeePersonDTO, not taken
-                ' from the insert itself, so this holds only while no other row is added to that
+                ' If the insert gave back no ID, the new row's ID is read back as the highest ID in
+                ' EmployeePersonDTO, so this holds only while no other row is added to that
                 ' table between the two statements.
                 sCmd = "select max(ID) from EmployeePersonDTO"
                 lLocalPersonID = ExecuteScalar(m_Conn, sCmd, False)
