@@ -119,6 +119,7 @@ Public Class Basics
             oCanvas = oPaintOn.CreateGraphics()
             oCanvas.DrawEllipse(oPen, lLeft, lTop, lDiameter, lDiameter)
             oCanvas.FillEllipse(oBrush, lLeft, lTop, lDiameter, lDiameter)
+            oCanvas.Dispose() : oPen.Dispose() : oBrush.Dispose()
         Catch ex As Exception
         End Try
     End Sub
@@ -1698,7 +1699,7 @@ Public Class Basics
             Dim address As IPAddress
             For Each address In hostInfo.AddressList
                 If address.AddressFamily.ToString = System.Net.Sockets.ProtocolFamily.InterNetworkV6.ToString Then
-                    oIP = address.ScopeId.ToString()
+                    oIP = address.ToString()
                 Else
                     oIP = address.ToString()
                     Dim bytes() As Byte = address.GetAddressBytes()
@@ -1875,6 +1876,7 @@ Public Class Basics
         If InStr(sPath, ":") = 2 Then
             'normaler Pfad Lw:\xxx
             iRet = WNetGetConnection(Left(sPath, 2), buffer, bufSize)
+            If InStr(buffer, vbNullChar) > 0 Then buffer = Left(buffer, InStr(buffer, vbNullChar) - 1)
             GetUNCPath = Trim(buffer)
             If GetUNCPath = "" Then GetUNCPath = sPath
         ElseIf sPath.StartsWith("\\") Then
