@@ -14,8 +14,8 @@ Public Class JALSANIXBasisForm
 
     'Verschieben der Form auf den Parent form
     Public Sub FormCenter()
-        ' If MyParentForm is Nothing or ShowDialog throws, the error is swallowed and no dialog
-        ' appears.
+        ' If MyParentForm is Nothing or ShowDialog throws, the error is passed on to the caller
+        ' and no dialog appears.
         Try
             ' Integer division centres over the parent; e.g. parent Left 100, Width 800, own Width
             ' 400 gives Left 300.
@@ -24,6 +24,7 @@ Public Class JALSANIXBasisForm
 
             ShowDialog(MyParentForm)
         Catch
+            Throw
 
         End Try
     End Sub
