@@ -28,6 +28,7 @@ Public Class MsgBoxExHook
     Private Const BUT_NO As String = "Nein"
 
     Private _hook As IntPtr
+    Private _hookProc As HookProc
 
 
     <DllImport("user32.dll", CharSet:=CharSet.Auto)> _
@@ -82,17 +83,18 @@ Public Class MsgBoxExHook
         Dim myThread As ProcessThread
         Dim threadId As Integer = 0
 
-        ' Takes the first thread reported as Running. If none is found, threadId stays 0 and no
+        ' Takes the thread whose Id matches the calling thread. If none is found, threadId stays 0 and no
         ' hook is set.
         For Each myThread In myThreads
-            If myThread.ThreadState = ThreadState.Running Then
+            If myThread.Id = AppDomain.GetCurrentThreadId() Then
                 threadId = myThread.Id
                 Exit For
             End If
         Next
 
         'set hook to the current thread
-        If threadId <> 0 Then _hook = SetWindowsHookEx(WH_CBT, AddressOf DialogHookProc, IntPtr.Zero, CInt(threadId))
+        _hookProc = New HookProc(AddressOf DialogHookProc)
+        If threadId <> 0 Then _hook = SetWindowsHookEx(WH_CBT, _hookProc, IntPtr.Zero, CInt(threadId))
     End Sub
 
     Public Sub UnHookDialog()
