@@ -278,6 +278,7 @@ Public Class ThermoFisherTests
         Assert.Equal(Convert.ToInt32(tr.EPD_GammaDose / 64), CInt(tr.EPD_Readings.fDoseHp10))
         Assert.True(tr.EPD_Readings.bDoseAlarm1Hp10)
         Assert.True(tr.EPD_Readings.lVisitSeconds >= 1)
+        Assert.InRange(tr.EPD_Readings.dtPeakTimeHp10, tIssued.AddSeconds(-1), Date.Now)
         Assert.Equal(5, tr.EPD_GammaAlarm1)
         ' Returned: no longer issued, dose cleared.
         Dim tc As ThermoFisher.clsThermoFisher = Reader()

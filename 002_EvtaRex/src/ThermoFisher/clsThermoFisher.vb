@@ -368,10 +368,10 @@ Public Class clsThermoFisher
 
 
         FunctionFlag = Hex(FunctionFlags)
-        ' Shift binds tighter than And, so this takes bits 8 to 11 of FunctionFlags as a value
-        ' from 0 to 15. Example: &H0112 gives 1, which maps to NeutronPhoton (2). 0 maps to
-        ' Photon, 3 to NeutronPhoton, and 2 or any other value to empty (0).
-        Select Case (FunctionFlags And &HFF00) >> 8 And &HF
+        ' Shift binds tighter than And, so this takes bits 8 to 12 of FunctionFlags as a value
+        ' from 0 to 31. Example: &H0112 gives 1, which maps to NeutronPhoton (2). 0 maps to
+        ' Photon, 3 to NeutronPhoton, &H10 to GammaGamma, and 2 or any other value to empty (0).
+        Select Case (FunctionFlags And &HFF00) >> 8 And &H1F
             Case 0
                 DosimeterTyp = 1
             Case 1
@@ -448,7 +448,7 @@ Public Class clsThermoFisher
         EPD_Readings.nResets = Resets
 
 
-        If Resets > 0 Then EPD_Readings.ErrorStatus = EPD_Readings.ErrorStatus And &H100
+        If Resets > 0 Then EPD_Readings.ErrorStatus = EPD_Readings.ErrorStatus Or &H100
 
         ' Bits 0, 1 and 2 of AlarmStatus are the two Hp10 dose alarms and the Hp07 dose alarm. The
         ' same bits of OtherAlarms are the matching DL alarms, which CheckEpdAlarms tests with
@@ -587,7 +587,7 @@ Public Class clsThermoFisher
             Dim openItems As ManagementObjectCollection = searcher.Get()
 
             For Each item As ManagementObject In openItems
-                Dim description As String = item.Properties("name").Value.ToString().ToUpper()
+                Dim description As String = Convert.ToString(item.Properties("name").Value).ToUpper()
 
                 If description.Contains("EPD IR PORT (COM") Then
                     sPort = description.Substring(description.LastIndexOf("(COM")).Replace("(COM", String.Empty).Replace(")", String.Empty)
@@ -644,9 +644,9 @@ Public Class clsThermoFisher
 
         rc = GetErrorDetails(nSource, nReason, nData)
         If rc = 0 Then rc = SetDiscoveryTimeslotPeriod(ComEPD.Port, 200)
-        If rc = 0 Then rc = SetDiscoveryTimeslotCount(ComEPD.Port, 1)
-        If rc = 0 Then rc = SetRetryCounts(1, 1)
-        If rc = 0 Then rc = SetDiscoveryExpirationPeriod(ComEPD.Port, 1000)
+        If rc > 0 Then rc = SetDiscoveryTimeslotCount(ComEPD.Port, 1)
+        If rc > 0 Then rc = SetRetryCounts(1, 1)
+        If rc > 0 Then rc = SetDiscoveryExpirationPeriod(ComEPD.Port, 1000)
         Return rc
     End Function
 
@@ -1053,7 +1053,7 @@ Public Class clsThermoFisher
         Dim nDoubleClickTime As Short = 0
         Dim nDisplayDefaultTime As Short = 0
         Dim nDisplayDefault As Short = 0
-        Dim bDisplayConfig(54) As Byte
+        Dim bDisplayConfig(55) As Byte
         Dim dtEpdTime, dtReturnTime As DateTime
         Dim lReturnTime As Int32 = 0
         Dim dtStart As DateTime = DateTime.Now
@@ -1316,7 +1316,7 @@ Public Class clsThermoFisher
             EPD_Readings.OtherAlarms = OtherAlarms
             EPD_Readings.nResets = Resets
 
-            If Resets > 0 Then EPD_Readings.ErrorStatus = EPD_Readings.ErrorStatus And &H100
+            If Resets > 0 Then EPD_Readings.ErrorStatus = EPD_Readings.ErrorStatus Or &H100
 
             EPD_Readings.bDoseAlarm1Hp10 = GetBit(AlarmStatus, 0)
             EPD_Readings.bDoseAlarm2Hp10 = GetBit(AlarmStatus, 1)
@@ -1453,7 +1453,7 @@ Public Class clsThermoFisher
         If xTime = 0 OrElse EpdClock - xTime < 0 Then
             dtPeak = New DateTime(1900, 1, 1)
         Else
-            dtPeak = New DateTime(1970, 1, 1).AddSeconds(xTime - EpdClock)
+            dtPeak = New DateTime(1970, 1, 1).AddSeconds(RealTime - (EpdClock - xTime))
         End If
         Return dtPeak
     End Function
