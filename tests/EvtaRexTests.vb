@@ -198,7 +198,7 @@ Public Class AutomessTests
         clsAutomess.GetLanguage()
         Dim d As New clsAutomess.clsDosimeter With {.MessModus = 1, .Serial = 1234, .DosisAlarm1 = 1, .DosisAlarm2 = 2,
             .DosisAlarm3 = 3, .DosisAlarm4 = 4, .DLAlarm1 = 5, .IDNr = 42, .JobNr = 7}
-        Assert.Equal("PD_K1_N0001234_W0000004_X0000003_Y0000002_Z0000001_L0000005_I0000042_J0000007", clsAutomess.DosimeterSetData(d))
+        Assert.Equal("PX_K1_N0001234_W0000004_X0000003_Y0000002_Z0000001_L0000005_I0000042_J0000007_F00000000", clsAutomess.DosimeterSetData(d))
         Assert.True("DD_T1_N0001234_D0000100_M0000000_W0000004_X0000003_Y0000002_Z0000001_L0000005_I0000042_J0000007_F0_S0_V1_C0_B3A" Like clsAutomess.GetDosimeterDaten)
         Assert.False("DD_T1_N00012A4_D0000100" Like clsAutomess.GetDosimeterDaten)
         Assert.True("??_B3F" Like clsAutomess.NAK)

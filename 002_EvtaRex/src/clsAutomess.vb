@@ -817,14 +817,14 @@ Public Class clsAutomess
     End Function
 
     ''' <summary>
-    ''' Builds the PD programming telegram from cDosimeter, without the "_Bxx" checksum. Each
+    ''' Builds the PX programming telegram from cDosimeter, without the "_Bxx" checksum. Each
     ''' numeric field is seven digits with leading zeros, e.g. Serial 4711 becomes "N0004711". A
     ''' value above 9999999, or a negative one, widens the field.
     ''' </summary>
     Public Shared Function DosimeterSetData(cDosimeter As clsDosimeter) As String
         Dim sBefehl As String
 
-        sBefehl = SetDosimeterDaten
+        sBefehl = SetDosimeterDatenExt
         ' Only the lowercase "k" is replaced; the "K" field letter stays. A MessModus of 10 or
         ' more makes this one-character field longer.
         sBefehl = Replace(sBefehl, "k", cDosimeter.MessModus.ToString)
