@@ -110,6 +110,18 @@ Public Class EvtaRexDataTests
             epd.CopyDosimeter2Bereich(cn)
             Assert.Equal("1/7/4,2/7/4,3/7/4", DosimeterAreas(cn, 100))
             Assert.Equal("4/7/4", DosimeterAreas(cn, 200))
+
+            ' System 3 gets areas 5 and 6; dosimeter 300 is in areas 4 and 5 already, so only
+            ' area 6 lacks it.
+            For Each sName As String In {"E", "F"}
+                Exec(cn, "insert into RadosBereiche (EPDSystem, RadosName, Aktiv) values (3, @n, 1)", "@n", sName)
+            Next
+            For Each lArea As Integer In {4, 5}
+                Exec(cn, "insert into RadosDosimeter (DNr, DCNr, EPDSystem, PNr, Zweck, EditAt) values (300, @a, 3, 8, 6, @t)", "@a", lArea, "@t", New Date(2026, 1, 1))
+            Next
+            epd.GetEPDSystems(cn)
+            epd.CopyDosimeter2Bereich(cn)
+            Assert.Equal("4/8/6,5/8/6,6/8/6", DosimeterAreas(cn, 300))
         End Using
     End Sub
 

@@ -71,8 +71,15 @@ Public Class clsEPD
                         For lRecurr = 0 To EPDSystems.Count - 1
                             If EPDSystems(lRecurr).SystemType = lSystem Then
                                 lRecNr = EPDSystems(lRecurr).RecNr
-                                ' Skips the area the source row already belongs to.
-                                If lLastDCNr <> lRecNr Then
+                                ' Skips the area the source row belongs to and any area that
+                                ' already holds this dosimeter.
+                                Dim cmdCount As New SqlCommand("select count(Nr) from RadosDosimeter where EPDSystem = @System and DNr = @DNr and DCNr = @DCNr", con)
+                                cmdCount.Parameters.AddWithValue("@System", lSystem)
+                                cmdCount.Parameters.AddWithValue("@DNr", lDNr)
+                                cmdCount.Parameters.AddWithValue("@DCNr", lRecNr)
+                                lReturn = CInt(cmdCount.ExecuteScalar)
+                                cmdCount.Dispose()
+                                If lLastDCNr <> lRecNr AndAlso lReturn = 0 Then
                                     ' Copies every column except Nr. DCNr still holds the source
                                     ' area here and is replaced by the target area below, using
                                     ' the returned value as the new row's Nr. Nothing is updated
