@@ -52,13 +52,14 @@ Public Class clsSprache
     ''' each call.
     ''' </summary>
     Public Function GetVoiceNames() As String()
-        Dim synth As New Speech.Synthesis.SpeechSynthesizer
-        Dim vs As ObjectModel.ReadOnlyCollection(Of Speech.Synthesis.InstalledVoice) = synth.GetInstalledVoices
-        Dim sText(vs.Count - 1) As String
-        For i As Integer = 0 To vs.Count - 1
-            sText(i) = vs(i).VoiceInfo.Name
-        Next
-        Return sText
+        Using synth As New Speech.Synthesis.SpeechSynthesizer
+            Dim vs As ObjectModel.ReadOnlyCollection(Of Speech.Synthesis.InstalledVoice) = synth.GetInstalledVoices
+            Dim sText(vs.Count - 1) As String
+            For i As Integer = 0 To vs.Count - 1
+                sText(i) = vs(i).VoiceInfo.Name
+            Next
+            Return sText
+        End Using
     End Function
 
     Public Function VoiceNameExist(ByVal sVoiceName As String) As Boolean

@@ -7,6 +7,8 @@ Imports System.Collections.ObjectModel
 Namespace System.Speech.Synthesis
 
     Public Class SpeechSynthesizer
+        Implements IDisposable
+
         ''' <summary>
         ''' An empty collection when espeak-ng is not installed.
         ''' </summary>
@@ -29,6 +31,12 @@ Namespace System.Speech.Synthesis
             Next
             Return New ReadOnlyCollection(Of InstalledVoice)(voices)
         End Function
+
+        ''' <summary>
+        ''' Nothing is held between calls, so there is nothing to release.
+        ''' </summary>
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class InstalledVoice
