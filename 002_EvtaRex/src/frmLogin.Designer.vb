@@ -72,7 +72,7 @@ Partial Class frmLogin
         '
         Me.UsernameTextBox.Location = New System.Drawing.Point(139, 26)
         Me.UsernameTextBox.Name = "UsernameTextBox"
-        Me.UsernameTextBox.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
+        Me.UsernameTextBox.PasswordChar = Global.Microsoft.VisualBasic.ChrW(0)
         Me.UsernameTextBox.Size = New System.Drawing.Size(220, 20)
         Me.UsernameTextBox.TabIndex = 0
         '
