@@ -66,8 +66,8 @@ Public Class frmVoteCOMPort
         ' http://wutils.com/wmi/root/cimv2/win32_pnpentity/
         lstCOMPorts.Items.Clear()
         lstCOMPorts.Sorted = True
-        Dim queryCollection As System.Management.ManagementObjectCollection
-        Dim search As System.Management.ManagementObjectSearcher
+        Dim queryCollection As System.Management.ManagementObjectCollection = Nothing
+        Dim search As System.Management.ManagementObjectSearcher = Nothing
         Dim item As System.Management.ManagementObject
         Dim ss_ugh As String
         Dim retstr As String
@@ -91,6 +91,9 @@ Public Class frmVoteCOMPort
 
             MessageBoxEx.Show(retstr, "COM-Schnittstellen ermitteln")
 
+        Finally
+            If queryCollection IsNot Nothing Then queryCollection.Dispose()
+            If search IsNot Nothing Then search.Dispose()
         End Try
     End Sub
 
@@ -105,6 +108,7 @@ Public Class frmVoteCOMPort
     Private Sub frmVoteCOMPort_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' Filling the list on Shown lets the dialog appear before the WMI query runs.
         Call ListCOMPorts()
+        Call FindCOMPort()
     End Sub
 
     Private Sub lstCOMPorts_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstCOMPorts.SelectedIndexChanged

@@ -12,6 +12,8 @@ Imports System.Text.RegularExpressions
 Namespace System.Management
 
     Public Class ManagementObjectSearcher
+        Implements IDisposable
+
         Private m_Query As String
 
         Public Sub New(queryString As String)
@@ -67,10 +69,16 @@ Namespace System.Management
             Next
             Return sDefault
         End Function
+
+        ''' <summary>
+        ''' Nothing is held between calls, so there is nothing to release.
+        ''' </summary>
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class ManagementObjectCollection
-        Implements IEnumerable
+        Implements IEnumerable, IDisposable
 
         Private m_Items As List(Of ManagementBaseObject)
 
@@ -81,6 +89,12 @@ Namespace System.Management
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return m_Items.GetEnumerator
         End Function
+
+        ''' <summary>
+        ''' Nothing is held between calls, so there is nothing to release.
+        ''' </summary>
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class ManagementBaseObject
