@@ -207,6 +207,17 @@ Public Class DallazoPersonTests
         Assert.Equal(lPNr, Current(f, "IRISID"))
         Assert.Equal(1, Exec(f.cnIRIS, "select count(*) from P2MS where PNr = @p and DosiConEmployeeKey = @k and Nummer = @n", "@p", lPNr, "@k", 5001, "@n", "1001"))
 
+        ' No keeps the link and goes on to another IRIS person, whom P2MS then names.
+        Dim lPNr2 As Integer = NewIRISPerson(f, "Maier", "Anna", "K12", #4/12/1978#)
+        WithDialogs(Sub() Click(f, "btnIRISID_Click", "btnIRISID"), Sub(d)
+                                                                         Seen.Add(d)
+                                                                         If d.Name = "" Then d.DialogResult = DialogResult.No : Return
+                                                                         PickIRISPerson(d, lPNr2)
+                                                                         Press(d, "btnOK")
+                                                                     End Sub)
+        Assert.Equal(lPNr2, Current(f, "IRISID"))
+        Assert.Equal(1, Exec(f.cnIRIS, "select count(*) from P2MS where PNr = @p and DosiConEmployeeKey = @k", "@p", lPNr2, "@k", 5001))
+
         Dim msgs As List(Of String) = WithDialogs(Sub() Click(f, "btnIRISID_Click", "btnIRISID"), Answer())
         Assert.Equal({"IRIS-ID zuordnen Yes No Cancel"}, msgs)
         Assert.Equal(0, Current(f, "IRISID"))

@@ -133,7 +133,7 @@ Partial Public Class frmMain
         ' inserting a second row. Its Nr is returned only when exactly one row was updated,
         ' otherwise 0.
         If lP2MSID > 0 Then
-            sSQL = "update P2MS set DosiConEmployeeKey = " & lEmployeeKey.ToString & " where Nr = " & lP2MSID.ToString
+            sSQL = "update P2MS set DosiConEmployeeKey = " & lEmployeeKey.ToString & ", PNr = " & lPNr.ToString & " where Nr = " & lP2MSID.ToString
             If ExecuteQuery(cnIRIS, sSQL) = 1 Then
                 Return lP2MSID
             Else
