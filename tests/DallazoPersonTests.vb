@@ -194,6 +194,13 @@ Public Class DallazoPersonTests
         Assert.DoesNotContain("MA1005", Column(Grid(f, "dgvEmployees"), "awstEmployeeNumber"))
         Assert.Equal(0, Exec(f.DosiCon.Conn, "select count(*) from EmployeeIdentifier where EmployeeKey = @k", "@k", 5005))
         Assert.Throws(Of Web.Services.Protocols.SoapException)(Sub() Employee(f, 5005))
+
+        ' With the service out of reach the user is asked before the local record goes.
+        SelectEmployee(f, "MA1003")
+        f.DosiCon.Client.Url = "http://127.0.0.1:1/"
+        msgs = WithDialogs(Sub() Click(f, "btnPerson_Click", "btnPersonDelete"), Sub(d) d.DialogResult = If(d.Text = "Personaldaten löschen", DialogResult.No, DialogResult.Yes))
+        Assert.Equal({"Löschen bestätigen Yes No", "Personaldaten löschen Yes No"}, msgs)
+        Assert.Contains("MA1003", Column(Grid(f, "dgvEmployees"), "awstEmployeeNumber"))
     End Sub
 
     <Fact>

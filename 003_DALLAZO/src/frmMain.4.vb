@@ -112,17 +112,23 @@ Partial Public Class frmMain
                 Else
 
                     Dim bSuccess As Boolean
-                    ' Any exception from the service lookup is treated as "person unknown at the
-                    ' service", and the local record is removed without a further prompt.
+                    Dim sLookupError As String = ""
+                    ' Any exception from the service lookup is shown, and the user is asked whether
+                    ' the local record should be removed.
                     Try
                         DosiConDTO = DosiCon.Client.getSingleEmployeeData(empIdent)
                         bSuccess = True
                     Catch ex As Exception
                         bSuccess = False
+                        sLookupError = ex.Message
                     End Try
 
                     If bSuccess = False Then
-                        sMsg = "Person bei Messstelle unbekannt."
+                        sMsg = "Person bei Messstelle unbekannt oder nicht erreichbar." & vbNewLine & vbNewLine &
+                                "DosiCon-Fehler:" & vbNewLine & sLookupError & vbNewLine & vbNewLine &
+                                "Möchten Sie die Daten jetzt hier" & vbNewLine & "im lokalen Bestand löschen ?"
+                        eResult = MessageBoxEx.Show(sMsg, "Personaldaten löschen", MessageBoxButtons.YesNo)
+                        If eResult = DialogResult.No Then Exit Sub
                         If DosiCon.DeleteLocalEmployee(lEmployeeKey, lCompanyKey, lPersonID) Then ShowEmployees()
                         Exit Sub
                     End If
@@ -214,6 +220,7 @@ Partial Public Class frmMain
                 eResult = .ShowDialog()
                 lCompanyKey = .CompanyKey
             End With
+            frmCompany.Dispose()
             If eResult <> DialogResult.OK Then Exit Sub
 
             ' A key below 1 means no company was picked in the dialog even though it returned OK.
@@ -238,6 +245,7 @@ Partial Public Class frmMain
                 eResult = frmVote.ShowDialog()
                 lIRISID = frmVote.IDNr
             End With
+            frmVote.Dispose()
             If eResult <> DialogResult.OK Then Exit Sub
 
             ' An ID below 1 means no IRIS person was chosen.
@@ -277,6 +285,7 @@ Partial Public Class frmMain
             sEmployeeNr = .MANr
             lEmployeeKey = .EmployeeKey
         End With
+        frmEdit.Dispose()
         If eResult <> DialogResult.OK Then Exit Sub
 
         ' After saving, the record is fetched again from the service and stored locally; for a new
