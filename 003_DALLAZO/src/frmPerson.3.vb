@@ -297,8 +297,8 @@ Partial Public Class frmPerson
         UpdateIRISData(per)
 
       Else
+        bOK = False
         If Not IsNothing(dtoR.responseEntryList) Then
-          bOK = False
           For Each resp As employeeResponseMessage In dtoR.responseEntryList
             If resp.messageCode = 12 Then
               sText = resp.messageCode.ToString
@@ -465,8 +465,8 @@ Partial Public Class frmPerson
 
 
       Else
+        bOK = False
         If Not IsNothing(dtoR.responseEntryList) Then
-          bOK = False
           For Each resp As employeeResponseMessage In dtoR.responseEntryList
             If resp.messageCode = 12 Then
               sText = resp.messageCode.ToString
