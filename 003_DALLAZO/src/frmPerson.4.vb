@@ -87,54 +87,58 @@ Partial Public Class frmPerson
         Dim oP As clsPerson
 
         frm = New frmVotePerson(cnIRIS, False)
-        If IsNothing(cmbCompany.SelectedRow) Then
-            MessageBoxEx.Show("Bitte wählen Sie einen Betrieb.", "Suche nicht möglich")
-            Exit Sub
-        End If
-        With frm
-            lCompanyKey = cmbCompany.SelectedRow.Cells("CompanyKey").Value
-            ' The IRIS search is limited to the company selected here: company key, then company
-            ' number, then IRIS company ID.
-            .CompanyID = _dosimeterConnection.GetIRISID2CompanyNumber(cnIRIS, _dosimeterConnection.GetCompanyNumber(lCompanyKey))
-            .ShowMode = 3
-            .StartPosition = FormStartPosition.CenterParent
-            If .ShowDialog = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
-            ' An IDNr below 1 means no person was chosen, so the fields stay as they are.
-            If .IDNr < 1 Then Exit Sub
-        End With
+        Try
+            If IsNothing(cmbCompany.SelectedRow) Then
+                MessageBoxEx.Show("Bitte wählen Sie einen Betrieb.", "Suche nicht möglich")
+                Exit Sub
+            End If
+            With frm
+                lCompanyKey = cmbCompany.SelectedRow.Cells("CompanyKey").Value
+                ' The IRIS search is limited to the company selected here: company key, then company
+                ' number, then IRIS company ID.
+                .CompanyID = _dosimeterConnection.GetIRISID2CompanyNumber(cnIRIS, _dosimeterConnection.GetCompanyNumber(lCompanyKey))
+                .ShowMode = 3
+                .StartPosition = FormStartPosition.CenterParent
+                If .ShowDialog = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
+                ' An IDNr below 1 means no person was chosen, so the fields stay as they are.
+                If .IDNr < 1 Then Exit Sub
+            End With
 
-        oP = New clsPerson
-        _irisPersonNumber = frm.IDNr
-        oP.ReadData(cnIRIS, _irisPersonNumber)
-        ' A person without a monitoring classification (ENr = 0) is rejected before any field is
-        ' filled.
-        If oP.ENr = 0 Then
-            s = "Zur gewählten Person fehlt die" & vbCrLf & "Einstufung zur Überwachung !"
-            MessageBoxEx.Show(s, "Neu anlegen nicht möglich")
-            Exit Sub
-        End If
-        With oP
-            ' RecNr replaces the chosen number and is the key that UpdateIRISData later uses in
-            ' its where clause.
-            _irisPersonNumber = .RecNr
-            lblIRISID.Text = .RecNr.ToString
-            txtName.Text = .Name
-            txtVorname.Text = .Vorname
-            txtGeburtsname.Text = .GebName
-            txtGeburtsort.Text = .GebOrt
-            optGeschlecht.CheckedIndex = IIf(.Male, 0, 1)
-            ' If the date assignment fails, the exception is ignored and the editor keeps its
-            ' previous value.
-            Try
-                dteGeboren.Value = .GebDatum
-            Catch ex As Exception
+            oP = New clsPerson
+            _irisPersonNumber = frm.IDNr
+            oP.ReadData(cnIRIS, _irisPersonNumber)
+            ' A person without a monitoring classification (ENr = 0) is rejected before any field is
+            ' filled.
+            If oP.ENr = 0 Then
+                s = "Zur gewählten Person fehlt die" & vbCrLf & "Einstufung zur Überwachung !"
+                MessageBoxEx.Show(s, "Neu anlegen nicht möglich")
+                Exit Sub
+            End If
+            With oP
+                ' RecNr replaces the chosen number and is the key that UpdateIRISData later uses in
+                ' its where clause.
+                _irisPersonNumber = .RecNr
+                lblIRISID.Text = .RecNr.ToString
+                txtName.Text = .Name
+                txtVorname.Text = .Vorname
+                txtGeburtsname.Text = .GebName
+                txtGeburtsort.Text = .GebOrt
+                optGeschlecht.CheckedIndex = IIf(.Male, 0, 1)
+                ' If the date assignment fails, the exception is ignored and the editor keeps its
+                ' previous value.
+                Try
+                    dteGeboren.Value = .GebDatum
+                Catch ex As Exception
 
-            End Try
+                End Try
 
-            cmbNation.Text = .Nation1
-            txtSSR.Text = .SSR
-        End With
+                cmbNation.Text = .Nation1
+                txtSSR.Text = .SSR
+            End With
 
+        Finally
+            frm.Dispose()
+        End Try
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
