@@ -9,8 +9,8 @@ data=bin/data
 mkdir -p "$data"
 sql=stubs/SqlServer/bin/Debug/net48/SqlServer.exe
 svc=stubs/DosiConService/bin/Debug/net48/DosiConService.exe
-[ -f "$data/DosiCon.db" ] || mono "$sql" --create "$data" DosiCon 001_NormeNia/src/DosiCon.sql
-[ -f "$data/IRIS.db" ] || mono "$sql" --create "$data" IRIS 003_DALLAZO/src/IRIS.sql
+[ -f "$data/DosiCon.db" ] || mono "$sql" --create "$data" DosiCon NormeNia/src/DosiCon.sql
+[ -f "$data/IRIS.db" ] || mono "$sql" --create "$data" IRIS DALLAZO/src/IRIS.sql
 [ -f "$data/DosiCon.xml" ] || cp stubs/DosiConService/DosiCon.xml "$data/"
 mono "$sql" 14330 "$data" & sqlpid=$!
 mono "$svc" 8088 "$data/DosiCon.xml" & svcpid=$!

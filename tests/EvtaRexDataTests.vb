@@ -8,7 +8,7 @@ Imports System.Net.Sockets
 Imports EvtaRex
 
 Public Class EvtaRexDataTests
-    Private Const IRIS As String = "003_DALLAZO/src/IRIS.sql"
+    Private Const IRIS As String = "DALLAZO/src/IRIS.sql"
 
     <Fact>
     Public Sub ExecuteScalarReturnsTheNewIDAndExecuteQueryReportsErrors()

@@ -12,7 +12,7 @@ Public Class NormeNiaTests
 
     ''' <summary>A clsDosiCon on a new local catalog, logged in to the service as frmMain does it.</summary>
     Private Shared Function NewDosiCon(Optional sPassword As String = Password) As clsDosiCon
-        Dim sCatalog As String = NewCatalog("001_NormeNia/src/DosiCon.sql")
+        Dim sCatalog As String = NewCatalog("NormeNia/src/DosiCon.sql")
         Using cn As SqlConnection = Open(sCatalog)
             Exec(cn, "insert into DosiConConnection (Username, Password, URLType) values (@u, @p, @t)", "@u", User, "@p", sPassword, "@t", 0)
         End Using
@@ -57,7 +57,7 @@ Public Class NormeNiaTests
     Public Sub DatabaseEditFillsTheLookupTablesFromTheEnums()
         Assert.Equal(-1, New clsDosiCon().DatabaseEdit())
         Dim d As clsDosiCon = NewDosiCon()
-        Using cnIRIS As SqlConnection = Open(NewCatalog("003_DALLAZO/src/IRIS.sql"))
+        Using cnIRIS As SqlConnection = Open(NewCatalog("DALLAZO/src/IRIS.sql"))
             Exec(cnIRIS, "insert into BfSBetriebe (Code, Name) values (@c, @n)", "@c", "K12", "@n", "Krankenhaus")
             d.cnIRIS = cnIRIS
             Assert.Equal(0, d.DatabaseEdit())
@@ -90,7 +90,7 @@ Public Class NormeNiaTests
         Dim addr As DataRow = d.GetTableCompanyAddresses(lID).Select("City is not null").Single()
         Assert.Equal({"Straße", "Am Wall", "DE"}, {addr("TypeName"), addr("Street"), addr("CountryShort")})
 
-        Using cnIRIS As SqlConnection = Open(NewCatalog("003_DALLAZO/src/IRIS.sql"))
+        Using cnIRIS As SqlConnection = Open(NewCatalog("DALLAZO/src/IRIS.sql"))
             Dim lNr As Integer = CInt(Exec(cnIRIS, "insert into MSNummer (MSNr, Nummer) values (1, @n); select cast(scope_identity() as int);", "@n", "010042"))
             Assert.Equal(CLng(lNr), d.GetIRISID2CompanyNumber(cnIRIS, d.GetCompanyNumber(901)))
         End Using

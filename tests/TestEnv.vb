@@ -107,8 +107,8 @@ Public Module TestEnv
     ''' AppStart's GetSettings (which only runs while AppPath is empty).
     ''' </summary>
     Public Sub NewSetup(Optional sPassword As String = Password)
-        Dim sLocal As String = NewCatalog("001_NormeNia/src/DosiCon.sql")
-        Dim sIRIS As String = NewCatalog("003_DALLAZO/src/IRIS.sql")
+        Dim sLocal As String = NewCatalog("NormeNia/src/DosiCon.sql")
+        Dim sIRIS As String = NewCatalog("DALLAZO/src/IRIS.sql")
         Using cn As SqlConnection = Open(sLocal)
             Exec(cn, "insert into DosiConConnection (Username, Password, URLType) values (@u, @p, @t)", "@u", User, "@p", sPassword, "@t", 0)
         End Using
@@ -121,7 +121,7 @@ Public Module TestEnv
             .LicFile = .AppPath & "DALLAZO.lic"
             .LicProductID = 3
         End With
-        File.WriteAllText(Basics.Setting.IniFile, File.ReadAllText(Path.Combine(Root, "003_DALLAZO", "src", "DALLAZO.ini")).
+        File.WriteAllText(Basics.Setting.IniFile, File.ReadAllText(Path.Combine(Root, "DALLAZO", "src", "DALLAZO.ini")).
             Replace("127.0.0.1,14330", "127.0.0.1," & SqlPort).Replace("127.0.0.1:8088", "127.0.0.1:" & SvcPort).
             Replace("Catalog=DosiCon", "Catalog=" & sLocal).Replace("Catalog=IRIS", "Catalog=" & sIRIS))
     End Sub
