@@ -94,7 +94,7 @@ Public Class MsgBoxExHook
 
         'set hook to the current thread
         _hookProc = New HookProc(AddressOf DialogHookProc)
-        If threadId <> 0 Then _hook = SetWindowsHookEx(WH_CBT, _hookProc, IntPtr.Zero, CInt(threadId))
+        If threadId <> 0 Then _hook = SetWindowsHookEx(WH_CBT, _hookProc, IntPtr.Zero, threadId)
     End Sub
 
     Public Sub UnHookDialog()
@@ -114,40 +114,40 @@ Public Class MsgBoxExHook
 
         ' Notification that a window is about to be activated 
         If nCode = HCBT_ACTIVATE Then
-            Dim Msgbox_rect As RECT
-            GetWindowRect(wParam, Msgbox_rect)
+            Dim boxRect As RECT
+            GetWindowRect(wParam, boxRect)
             Dim half_height As Integer
-            half_height = Msgbox_rect.Bottom - Msgbox_rect.Top
+            half_height = boxRect.Bottom - boxRect.Top
             ' CType rounds a .5 result to even, so a height of 301 gives 150 and 303 gives 152.
             half_height = CType(half_height / 2, Integer)
             Dim half_width As Integer
-            half_width = Msgbox_rect.Right - Msgbox_rect.Left
+            half_width = boxRect.Right - boxRect.Left
             half_width = CType(half_width / 2, Integer)
 
             ' Get a handle to dialog box.(parent window of the control)
-            Dim mainwindowHandle As IntPtr
+            Dim parentHandle As IntPtr
             ' Centring uses the window that GetParent returns for the activated window.
-            mainwindowHandle = GetParent(wParam)
+            parentHandle = GetParent(wParam)
             ' Get the window rectangle.
             Dim windowRect As RECT
-            GetWindowRect(mainwindowHandle, windowRect)
+            GetWindowRect(parentHandle, windowRect)
 
-            Dim TOPX As Integer
-            Dim TOPY As Integer
-            ' Centre of the parent. For example, Left 100 and Right 900 give TOPX 500.
-            TOPY = CType(windowRect.Top + (windowRect.Bottom - windowRect.Top) / 2, Integer)
-            TOPX = CType(windowRect.Left + (windowRect.Right - windowRect.Left) / 2, Integer)
+            Dim parentCenterX As Integer
+            Dim parentCenterY As Integer
+            ' Centre of the parent. For example, Left 100 and Right 900 give parentCenterX 500.
+            parentCenterY = CType(windowRect.Top + (windowRect.Bottom - windowRect.Top) / 2, Integer)
+            parentCenterX = CType(windowRect.Left + (windowRect.Right - windowRect.Left) / 2, Integer)
 
-            Dim TOPlebuts As Integer
-            Dim TOPreBuis As Integer
+            Dim boxLeft As Integer
+            Dim boxTop As Integer
             ' Top-left corner that puts the box centre on the parent centre. A box 300 wide with
-            ' TOPX 500 starts at X 350.
-            TOPlebuts = TOPX - half_width
-            TOPreBuis = TOPY - half_height
+            ' parentCenterX 500 starts at X 350.
+            boxLeft = parentCenterX - half_width
+            boxTop = parentCenterY - half_height
 
-            ' &H15 is SWP_NOSIZE (1) + SWP_NOZORDER (4) + SWP_NOACTIVATE (16), so only X and Y
-            ' take effect. The size 0, 0 and insert-after 0 are ignored.
-            SetWindowPos(wParam, 0, TOPlebuts, TOPreBuis, 0, 0, &H15)
+            ' With SWP_NOSIZE, SWP_NOZORDER and SWP_NOACTIVATE only X and Y take effect. The size
+            ' 0, 0 and insert-after 0 are ignored.
+            SetWindowPos(wParam, 0, boxLeft, boxTop, 0, 0, SWP_NOSIZE Or SWP_NOZORDER Or SWP_NOACTIVATE)
 
             ' Unhook the dialog window.
             UnhookWindowsHookEx(_hook)
