@@ -69,8 +69,8 @@ Public Class frmVoteCOMPort
         Dim queryCollection As System.Management.ManagementObjectCollection = Nothing
         Dim search As System.Management.ManagementObjectSearcher = Nothing
         Dim item As System.Management.ManagementObject
-        Dim ss_ugh As String
-        Dim retstr As String
+        Dim sDeviceName As String
+        Dim sMessage As String
 
         Try
             ' Alle COM-Schnittstellen abfragen:
@@ -80,16 +80,16 @@ Public Class frmVoteCOMPort
                 If Not IsNothing(item.Properties("name").Value) Then
                     ' Upper-casing lets the case-sensitive "(COM" checks here and in the parsers
                     ' also match "(com".
-                    ss_ugh = item.Properties("name").Value.ToString.ToUpper
+                    sDeviceName = item.Properties("name").Value.ToString.ToUpper
                     ' Einträge ohne coms aussortieren:
-                    If ss_ugh.Contains("(COM") Then lstCOMPorts.Items.Add(ss_ugh)
+                    If sDeviceName.Contains("(COM") Then lstCOMPorts.Items.Add(sDeviceName)
                 End If
             Next item
         Catch ex As Exception
             ' Entries added before the failure stay in the list.
-            retstr = "Es ist ein Fehler aufgetreten:" & vbCrLf & vbCrLf & ex.Message
+            sMessage = "Es ist ein Fehler aufgetreten:" & vbCrLf & vbCrLf & ex.Message
 
-            MessageBoxEx.Show(retstr, "COM-Schnittstellen ermitteln")
+            MessageBoxEx.Show(sMessage, "COM-Schnittstellen ermitteln")
 
         Finally
             If queryCollection IsNot Nothing Then queryCollection.Dispose()
