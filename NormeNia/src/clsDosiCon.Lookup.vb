@@ -22,41 +22,41 @@ Partial Public Class clsDosiCon
     Dim lLocalResultID As Integer = 0
     ' Starts at 0 for the first page, then carries the previous page's maxKey so each call
     ' continues after the last page.
-    Dim lMsNr As Long
+    Dim lMax As Long
 
     Dim lHit As Integer
-    Dim mustTestExist As DosiCon.measurementResultList
+    Dim oResults As DosiCon.measurementResultList
     Dim tLastDose As Date
     Dim sQuery As String
     Dim sCheck As String
-    Dim m_resultDTOTable As DataTable = New DataTable
+    Dim dtStoredResults As DataTable = New DataTable
     Dim foundRow As DataRow
     Dim i As Integer
 
     ' The query uses distinct because setting PrimaryKey below throws if resultIdentifier repeats.
     ' The snapshot is taken once, so rows written during this run are not in it.
     sQuery = "select distinct resultIdentifier from dbo.MeasurementResultDTO order by resultIdentifier"
-    m_resultDTOTable = FillTable(m_Conn, sQuery)
+    dtStoredResults = FillTable(m_Conn, sQuery)
     ' Rows.Find needs a primary key on the table.
-    m_resultDTOTable.PrimaryKey = New DataColumn() {m_resultDTOTable.Columns("resultIdentifier")}
+    dtStoredResults.PrimaryKey = New DataColumn() {dtStoredResults.Columns("resultIdentifier")}
 
     lCount = 0
     Do
-      mustTestExist = Client.getResultList(tLastSynch, lMsNr)
+      oResults = Client.getResultList(tLastSynch, lMax)
       ' A reply without a data list ends paging even if moreDataAvailable was set.
-      If IsNothing(mustTestExist.dataList) Then Exit Do
-      If (mustTestExist.moreDataAvailable) Then
+      If IsNothing(oResults.dataList) Then Exit Do
+      If (oResults.moreDataAvailable) Then
         ' LastSync reports the shipping date of the first item of each page that is followed by
         ' another page.
-        tLastDose = mustTestExist.dataList(0).shippingDate
+        tLastDose = oResults.dataList(0).shippingDate
         RaiseEvent LastSync(tLastDose)
       End If
       bAvailable = False
       sCheck = ""
-      For i = 0 To mustTestExist.dataList.GetUpperBound(0)
+      For i = 0 To oResults.dataList.GetUpperBound(0)
         ' Identifiers are integers, so they are joined into the IN list without quoting, e.g.
         ' "101,102,105".
-        sCheck = AddComma(sCheck) & mustTestExist.dataList(i).resultIdentifier.ToString
+        sCheck = AddComma(sCheck) & oResults.dataList(i).resultIdentifier.ToString
       Next
       ' An empty page leaves sCheck empty; the count query is skipped and the row loop below runs
       ' zero times.
@@ -65,26 +65,26 @@ Partial Public Class clsDosiCon
         lHit = ExecuteScalar2Int32(m_Conn, sQuery, False)
         ' If every identifier on the page already has a row, the whole page is skipped without a
         ' per-row check.
-        If lHit = mustTestExist.dataList.GetUpperBound(0) + 1 Then
+        If lHit = oResults.dataList.GetUpperBound(0) + 1 Then
           bAvailable = True
         End If
       End If
 
       If bAvailable = False Then
-        For i = 0 To mustTestExist.dataList.GetUpperBound(0)
-          lPercent = GetPercentByRow(i, mustTestExist.dataList.GetUpperBound(0))
+        For i = 0 To oResults.dataList.GetUpperBound(0)
+          lPercent = GetPercentByRow(i, oResults.dataList.GetUpperBound(0))
           RaiseEvent Progress(lPercent)
           ' DoEvents lets the form repaint and handle input between rows. Any handler it runs can
           ' reenter this class while the download is in progress.
           System.Windows.Forms.Application.DoEvents()
           bAvailable = False
-          lResultIdentifier = mustTestExist.dataList(i).resultIdentifier
-          foundRow = m_resultDTOTable.Rows.Find(New Object() {lResultIdentifier})
+          lResultIdentifier = oResults.dataList(i).resultIdentifier
+          foundRow = dtStoredResults.Rows.Find(New Object() {lResultIdentifier})
           If Not (foundRow Is Nothing) Then
             bAvailable = True
           End If
           If bAvailable = False Then
-            lHit = WriteResultDTO(mustTestExist.dataList(i), lLocalResultID)
+            lHit = WriteResultDTO(oResults.dataList(i), lLocalResultID)
             If lHit < 0 Then
               ' Removes what the failed write left under lLocalResultID before aborting the
               ' download.
@@ -96,9 +96,9 @@ Partial Public Class clsDosiCon
         Next
       End If
 
-      lMsNr = mustTestExist.maxKey
+      lMax = oResults.maxKey
       iDotNo = iDotNo + 1
-    Loop Until Not mustTestExist.moreDataAvailable
+    Loop Until Not oResults.moreDataAvailable
 
     ' The download time is recorded only after all pages were read without a failed write.
     lHit = WriteLastDownUpLoad(2, True)
@@ -217,7 +217,7 @@ Partial Public Class clsDosiCon
   ''' exists.
   ''' </summary>
   Public Function GetAvailableDosimeterDTO(ByVal lDosimeterID As Integer) As DosiCon.availableDosimeterDTO
-    Dim lLocalDosimeterID As Integer
+    Dim lLocalEmployeeID As Integer
     Dim sQuery As String
 
     GetAvailableDosimeterDTO = New DosiCon.availableDosimeterDTO
@@ -228,11 +228,10 @@ Partial Public Class clsDosiCon
     row = GetDataRow(m_Conn, sQuery)
     If IsNothing(row) Then Return Nothing
 
-    ' Despite its name, this variable holds the local employee ID from AssignedEmployeeID.
-    lLocalDosimeterID = CNull2Int32(row.Item("AssignedEmployeeID"))
+    lLocalEmployeeID = CNull2Int32(row.Item("AssignedEmployeeID"))
     With GetAvailableDosimeterDTO
       .dosimeterId = GetDosimeterIdentifier(lDosimeterID)
-      If lLocalDosimeterID <> 0 Then .assignedEmployeeId = GetEmployeeIdentifier(lLocalDosimeterID)
+      If lLocalEmployeeID <> 0 Then .assignedEmployeeId = GetEmployeeIdentifier(lLocalEmployeeID)
       .wearingStartDate = CNull2Date(row.Item("WearingStartDate"))
       .wearingEndDate = CNull2Date(row.Item("WearingendDate"))
       .nonLegal = CNull2Boolean(row.Item("NonLegal"))
