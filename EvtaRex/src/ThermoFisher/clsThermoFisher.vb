@@ -508,12 +508,12 @@ Public Class clsThermoFisher
     Public Function JALSANIX_TF_DosimeterWrite(ByVal uDosimeter As clsAutomess.clsDosimeter) As Int16
         ' schreibt die Werte in Dosimeter
         Dim rc, mRet As Int16
-        Dim lLongValue As Int32
+        Dim lReturnTime As Int32
         Dim lSeconds As Int32
-        Dim mToTime As DateTime
-        Dim mnowTime As DateTime
-        Dim tspDifference As TimeSpan
-        lLongValue = 0
+        Dim dtReturnTime As DateTime
+        Dim dtEpdTime As DateTime
+        Dim tsDifference As TimeSpan
+        lReturnTime = 0
 
         With uDosimeter
             EPD_GammaAlarm1 = .DosisAlarm1
@@ -543,22 +543,22 @@ Public Class clsThermoFisher
 
         mRet = WriteAlarmRateThresholds(Hp10Rate1On, Hp10Rate2On, Hp07RateOn, Hp10Rate1Off, Hp10Rate2Off, Hp07RateOff)
 
-        mToTime = Now.AddMonths(1)
-        mnowTime = New DateTime(1970, 1, 1).AddSeconds(RealTime)
+        dtReturnTime = Now.AddMonths(1)
+        dtEpdTime = New DateTime(1970, 1, 1).AddSeconds(RealTime)
 
-        tspDifference = DateTime.Now - mnowTime
-        lLongValue = Convert.ToInt32(tspDifference.TotalSeconds)
+        tsDifference = DateTime.Now - dtEpdTime
+        lReturnTime = Convert.ToInt32(tsDifference.TotalSeconds)
 
 
-        tspDifference = mToTime - mnowTime
-        lSeconds = Convert.ToInt32(tspDifference.TotalSeconds)
+        tsDifference = dtReturnTime - dtEpdTime
+        lSeconds = Convert.ToInt32(tsDifference.TotalSeconds)
 
         ' The result is the device clock value at the return date: EpdClock plus the seconds from
-        ' now to mToTime, because the device real-time terms cancel. Example: EpdClock 5000 and a
+        ' now to dtReturnTime, because the device real-time terms cancel. Example: EpdClock 5000 and a
         ' 30-day month give 5000 + 2592000 = 2597000. RealTime and EpdClock must come from a
         ' recent ReadEpdStatus; nothing in this method refreshes them.
-        lLongValue = lSeconds + EpdClock - lLongValue
-        mRet = WriteReturnForReadTime(lLongValue)
+        lReturnTime = lSeconds + EpdClock - lReturnTime
+        mRet = WriteReturnForReadTime(lReturnTime)
 
 
         Dim sName As String = uDosimeter.IDNr.ToString + "-" + uDosimeter.JobNr.ToString
