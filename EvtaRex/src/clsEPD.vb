@@ -68,9 +68,9 @@ Public Class clsEPD
                         lLastRecNr = CNull2Int32(rowLastDosi("Nr"))
                         ' Relies on EPDSystems having been filled by GetEPDSystems. With an empty
                         ' list, no rows are copied.
-                        For lRecurr = 0 To EPDSystems.Count - 1
-                            If EPDSystems(lRecurr).SystemType = lSystem Then
-                                lRecNr = EPDSystems(lRecurr).RecNr
+                        For lAreaIdx = 0 To EPDSystems.Count - 1
+                            If EPDSystems(lAreaIdx).SystemType = lSystem Then
+                                lRecNr = EPDSystems(lAreaIdx).RecNr
                                 ' Skips the area the source row belongs to and any area that
                                 ' already holds this dosimeter.
                                 Dim cmdCount As New SqlCommand("select count(Nr) from RadosDosimeter where EPDSystem = @System and DNr = @DNr and DCNr = @DCNr", con)
@@ -114,7 +114,7 @@ Public Class clsEPD
         Dim lDCNr As Integer
         Dim lLastDCNr As Integer
         Dim lRecNr As Integer
-        Dim lLastRecNr As Integer
+        Dim lAffected As Integer
         Dim lDNr As Integer
         Dim sSQL As String
         Dim idx As Integer
@@ -122,7 +122,7 @@ Public Class clsEPD
         Dim rsAreas As New Recordset
         Dim rsDosi As New Recordset
         Dim rsLastDosi As New Recordset
-        Dim rsRecurr As New Recordset
+        Dim rsTarget As New Recordset
 
 
         For lSystem = 2 To 3
@@ -136,13 +136,12 @@ Public Class clsEPD
                 lDCNr = CNull2Int32(rsAreas.Fields(0).Value)
                 rsAreas.Close()
                 sSQL = "update RadosDosimeter set DCNr = " & lDCNr.ToString & " where EPDSystem = " & lSystem.ToString & " and DCNr = 0"
-                ' Here lLastRecNr receives the number of affected records, not a record number.
-                cn.Execute(sSQL, lLastRecNr)
+                cn.Execute(sSQL, lAffected)
             End If
             rsDosi.Close()
 
             sSQL = "delete from RadosDosimeter where Nr NOT IN (select MIN(X.Nr) from RadosDosimeter As X group by X.DCNr, X.DNr)"
-            cn.Execute(sSQL, lLastRecNr)
+            cn.Execute(sSQL, lAffected)
 
             sSQL = "select DNr, count(DCNr) from RadosDosimeter where EPDSystem = " & lSystem.ToString & " group by DNr having count(DCNr) < (select count(Nr) from RadosBereiche where EPDSystem = " & lSystem.ToString & ") order by DNr"
             rsDosi.Open(sSQL, cn, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
@@ -153,14 +152,14 @@ Public Class clsEPD
                     rsLastDosi.Open(sSQL, cn, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
                     If rsLastDosi.RecordCount = 1 Then
                         lLastDCNr = CNull2Int32(rsLastDosi.Fields("DCNr").Value)
-                        For lRecurr = 0 To EPDSystems.Count - 1
-                            If EPDSystems(lRecurr).SystemType = lSystem Then
-                                lRecNr = EPDSystems(lRecurr).RecNr
+                        For lAreaIdx = 0 To EPDSystems.Count - 1
+                            If EPDSystems(lAreaIdx).SystemType = lSystem Then
+                                lRecNr = EPDSystems(lAreaIdx).RecNr
                                 If lLastDCNr <> lRecNr Then
                                     sSQL = "select * from RadosDosimeter where EPDSystem = " & lSystem.ToString & " and DNr = " & lDNr.ToString & " and DCNr = " & lRecNr.ToString
-                                    rsRecurr.Open(sSQL, cn, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
-                                    If rsRecurr.RecordCount = 0 Then
-                                        rsRecurr.AddNew()
+                                    rsTarget.Open(sSQL, cn, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                                    If rsTarget.RecordCount = 0 Then
+                                        rsTarget.AddNew()
                                         ' Fields are copied by position, so both recordsets must
                                         ' have the same column order. Both select every column of
                                         ' RadosDosimeter.
@@ -168,13 +167,13 @@ Public Class clsEPD
                                             ' The key column Nr is matched without regard to case
                                             ' and left for the database to fill.
                                             If LCase(rsLastDosi.Fields(idx).Name) <> LCase("Nr") Then
-                                                rsRecurr.Fields(idx).Value = rsLastDosi.Fields(idx).Value
+                                                rsTarget.Fields(idx).Value = rsLastDosi.Fields(idx).Value
                                             End If
                                         Next
-                                        rsRecurr.Fields("DCNr").Value = lRecNr
-                                        rsRecurr.Update()
+                                        rsTarget.Fields("DCNr").Value = lRecNr
+                                        rsTarget.Update()
                                     End If
-                                    rsRecurr.Close()
+                                    rsTarget.Close()
                                 End If
                             End If
                             Application.DoEvents()
