@@ -1300,13 +1300,13 @@ Public Class Basics
             ctr = New System.Windows.Forms.Label
             ctr.Name = "Dummy"
         End If
-        Dim infragisticscontainer As ContainerControl
-        infragisticscontainer = TryCast(ctr, ContainerControl)
+        Dim oContainer As ContainerControl
+        oContainer = TryCast(ctr, ContainerControl)
         ' The loop descends through nested containers to the innermost focused control. A
         ' container with no ActiveControl ends it with Nothing.
-        Do While (Not infragisticscontainer Is Nothing)
-            ctr = infragisticscontainer.ActiveControl
-            infragisticscontainer = TryCast(ctr, ContainerControl)
+        Do While (Not oContainer Is Nothing)
+            ctr = oContainer.ActiveControl
+            oContainer = TryCast(ctr, ContainerControl)
         Loop
         Return ctr
     End Function
