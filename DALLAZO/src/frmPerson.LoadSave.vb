@@ -288,7 +288,7 @@ Partial Public Class frmPerson
     Try
       sText = ""
       dtoR = _dosimeterConnection.Client.updateSingleEmployeeData(dto)
-      If DirectCast(dtoR, abstractResponse).result = responseResult.success Then
+      If dtoR.result = responseResult.success Then
         _maNumber = dtoR.employeeId.awstEmployeeNumber
         mEmployeeKey = dtoR.employeeId.employeeKey
         sText = "Geänderte Mitarbeit: " & _maNumber
@@ -300,7 +300,7 @@ Partial Public Class frmPerson
         bOK = False
         If Not IsNothing(dtoR.responseEntryList) Then
           For Each resp As employeeResponseMessage In dtoR.responseEntryList
-            If resp.messageCode = 12 Then
+            If resp.messageCode = EmployeeResponseMessageCode.DUPLICATE_EMPLOYEE Then
               sText = resp.messageCode.ToString
             Else
               sText = sText & " " & resp.messageCode.ToString
@@ -413,8 +413,8 @@ Partial Public Class frmPerson
       sText = ""
       dtoR = _dosimeterConnection.Client.createSingleEmployee(dto)
 
-      If DirectCast(dtoR, NormeNia.DosiCon.abstractResponse).result = responseResult.success Then
-        _maNumber = DirectCast(dtoR, NormeNia.DosiCon.employeeUpdateResponse).employeeId.awstEmployeeNumber
+      If dtoR.result = responseResult.success Then
+        _maNumber = dtoR.employeeId.awstEmployeeNumber
         If Len(Trim(_maNumber)) < 3 Then
           bOK = False
           sText = "Von DosiCon wurde keine Mitarbeitsnummer übermittelt !"
@@ -422,7 +422,7 @@ Partial Public Class frmPerson
           Exit Sub
         End If
 
-        mEmployeeKey = DirectCast(dtoR, NormeNia.DosiCon.employeeUpdateResponse).employeeId.employeeKey
+        mEmployeeKey = dtoR.employeeId.employeeKey
 
         sText = "Neue Mitarbeit: " & _maNumber
         MessageBoxEx.Show(sText, "Personaldaten übertragen")
@@ -468,7 +468,7 @@ Partial Public Class frmPerson
         bOK = False
         If Not IsNothing(dtoR.responseEntryList) Then
           For Each resp As employeeResponseMessage In dtoR.responseEntryList
-            If resp.messageCode = 12 Then
+            If resp.messageCode = EmployeeResponseMessageCode.DUPLICATE_EMPLOYEE Then
               sText = resp.messageCode.ToString
               If Not IsNothing(dtoR.duplicateEmployeeList) Then
                 For Each did As employeeIdentifier In dtoR.duplicateEmployeeList
