@@ -326,7 +326,7 @@ Partial Public Class frmPerson
 
 
     Dim sText As String
-    Dim lCoNetPNr As Int64
+    Dim lCompanyID As Int64
     Dim sNuc As String
 
     Dim dtoR As employeeCreateResponse
@@ -430,9 +430,9 @@ Partial Public Class frmPerson
         If Not IsNothing(cnIRIS) Then
           If cnIRIS.State = ConnectionState.Open Then
 
-            lCoNetPNr = cmbCompany.SelectedRow.Cells.Item("CompanyID").Value
+            lCompanyID = cmbCompany.SelectedRow.Cells.Item("CompanyID").Value
 
-            sText = "select Nr from MSNummer where DosiConID = " & lCoNetPNr.ToString
+            sText = "select Nr from MSNummer where DosiConID = " & lCompanyID.ToString
             _irisBNumber = ExecuteScalar(cnIRIS, sText, False)
 
             _irisMaNumber = Mid(_maNumber, 3)
@@ -444,11 +444,10 @@ Partial Public Class frmPerson
             If IsNothing(dr) Then
               sText = "insert into P2MS (PNr, BNr, Nummer, Name, Vorname, DosiConEmployeeKey) values (" & _irisPersonNumber.ToString & "," & _irisBNumber.ToString & ",'" & Replace(_irisMaNumber, "'", "''") & "','" & Microsoft.VisualBasic.Left(per.lastName, 25) & "','" & Microsoft.VisualBasic.Left(per.firstName, 25) & "'," & mEmployeeKey.ToString & ")"
             Else
-              sText = "update P2MS set DosiConID = " & _dosimeterConnection.GetEmployeeID(mEmployeeKey).ToString & ", DosiConUpdate = 1, DosiConUpdated = 1, DosiConEmployeeKey = " & mEmployeeKey.ToString & ", Name = '" & Microsoft.VisualBasic.Left(per.lastName, 25) & "', Vorname = '" & Microsoft.VisualBasic.Left(per.firstName, 25) & "' where Nr = " & CNull2Int64(dr.Item("Nr")).ToString
               sText = "update P2MS set DosiConUpdated = 1, DosiConEmployeeKey = " & mEmployeeKey.ToString & ", Name = '" & Microsoft.VisualBasic.Left(per.lastName, 25) & "', Vorname = '" & Microsoft.VisualBasic.Left(per.firstName, 25) & "' where Nr = " & CNull2Int64(dr.Item("Nr")).ToString
             End If
 
-            lCoNetPNr = ExecuteScalar(cnIRIS, sText, False)
+            ExecuteScalar(cnIRIS, sText, False)
 
             Dim oPer As New employeePersonDTO With {
                       .nameOfBirth = per.nameOfBirth,
