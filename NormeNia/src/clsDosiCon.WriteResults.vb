@@ -171,7 +171,6 @@ Partial Public Class clsDosiCon
             If lLocalPersonID <= 0 Then
 
                 ' nimm die neueste
-                sCmd = "select top 1 ID from EmployeePersonDTO order by LastSynchronized desc"
                 ' If the insert gave back no ID, the new row's ID is read back as the highest ID in
                 ' EmployeePersonDTO, so this holds only while no other row is added to that
                 ' table between the two statements.
