@@ -166,9 +166,9 @@ Partial Public Class frmMain
                         Exit Sub
                     End Try
 
-                    ' A nonzero result means the service refused; each message code is listed on
-                    ' its own line and the local record stays.
-                    If CInt(DosiConResponse.result) <> 0 Then
+                    ' A result other than SUCCESS means the service refused; each message code is
+                    ' listed on its own line and the local record stays.
+                    If DosiConResponse.result <> responseResult.SUCCESS Then
                         sMsg = "DosiCon hat die Datenlöschung verweigert."
                         If Not IsNothing(DosiConResponse.responseEntryList) Then
                             sMsg = sMsg & vbNewLine & vbNewLine

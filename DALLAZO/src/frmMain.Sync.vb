@@ -103,11 +103,11 @@ Partial Public Class frmMain
                 oDosi.Add(DosiCon.GetDosimeterIdentifier(lDosiID))
                 AddToText("Upload Verlustmeldung ... ", True)
                 ' The server is told first. The local record is marked lost only after the server
-                ' replies with resultCode 0.
+                ' replies with resultCode SUCCESS.
                 oReply = DosiCon.Client.markDosimetersInListAsLost(oDosi.ToArray)
                 ' The request list holds exactly one dosimeter, so only the first reply is
                 ' checked.
-                If Not oReply(0).resultCode = 0 Then
+                If Not oReply(0).resultCode = NormeNia.DosiCon.resultCode.SUCCESS Then
                     sMsg = CType(oReply(0).resultCode, String)
                     AddToText("Fehler " & sMsg, True)
                     MessageBoxEx.Show(sMsg, "Fehler bei Verlustmeldung")

@@ -184,9 +184,9 @@ Partial Public Class clsDosiCon
             dosiIdent.dosimeterKey = CNull2Int32(Row("DosimeterKey"))
             Try
                 dosiState = m_Client.getSingleDosimeterState(dosiIdent)
-                ' Only a non-zero state removes the local assignment, and it removes every
-                ' assignment row of that dosimeter.
-                If dosiState.state <> 0 Then
+                ' Only a state other than AVAILABLE removes the local assignment, and it removes
+                ' every assignment row of that dosimeter.
+                If dosiState.state <> dosimeterState.AVAILABLE Then
                     lDosimeterID = GetDosimeterID(dosiIdent.dosimeterKey)
                     StrSquery = "delete from [dbo].[AssignmentDTO] where DosimeterID = " & lDosimeterID.ToString
                     lAssignedRecID = ExecuteQuery(m_Conn, StrSquery, "")
