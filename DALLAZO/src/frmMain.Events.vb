@@ -541,10 +541,10 @@ Partial Public Class frmMain
             StartPosition = FormStartPosition.Manual
             ' Indexing AllScreens throws when the saved screen number no longer exists, and the
             ' Catch then centres the window.
-            Dim oScreen As Screen = Windows.Forms.Screen.AllScreens(CInt(My.Settings.lScreenNr))
-            Location = New Point(CInt(My.Settings.lScreenLeft), CInt(My.Settings.lScreenTop))
-            Height = CInt(My.Settings.lScreenHeight)
-            Width = CInt(My.Settings.lScreenWidth)
+            Dim oScreen As Screen = Windows.Forms.Screen.AllScreens(My.Settings.lScreenNr)
+            Location = New Point(My.Settings.lScreenLeft, My.Settings.lScreenTop)
+            Height = My.Settings.lScreenHeight
+            Width = My.Settings.lScreenWidth
 
         Catch ex As Exception
             StartPosition = FormStartPosition.CenterScreen
