@@ -240,9 +240,9 @@ Partial Public Class frmMain
             .CountryID = iCountry
 
             .StartPosition = Windows.Forms.FormStartPosition.CenterParent
-            Dim DialogResult As DialogResult = .ShowDialog()
+            Dim eResult As DialogResult = .ShowDialog()
 
-            If DialogResult = DialogResult.OK Then
+            If eResult = DialogResult.OK Then
 
                 ' Lesen der Firmen
                 ReadCompanys()
@@ -313,9 +313,9 @@ Partial Public Class frmMain
             .DateLast = dtMin
             .DateOther = dtOther
             .StartPosition = Windows.Forms.FormStartPosition.CenterParent
-            Dim DialogResult As DialogResult = .ShowDialog()
+            Dim eResult As DialogResult = .ShowDialog()
 
-            If DialogResult = DialogResult.OK Then
+            If eResult = DialogResult.OK Then
                 dtMin = .DateVoted
             Else
                 Exit Sub
@@ -328,14 +328,14 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub btnFilterResults_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFilterResults.Click
-        Dim DialogResult As DialogResult
+        Dim eResult As DialogResult
         Dim f As frmFilterResults = New frmFilterResults(DosiCon)
         With f
             .Filter = cBRABEZAFilter
             .StartPosition = Windows.Forms.FormStartPosition.CenterParent
-            DialogResult = .ShowDialog()
+            eResult = .ShowDialog()
         End With
-        If DialogResult = Windows.Forms.DialogResult.OK Then
+        If eResult = Windows.Forms.DialogResult.OK Then
             ' The list shows the filter's company, so the tab's combo moves to it.
             If cBRABEZAFilter.CompanyID > 0 Then cmbCompanyResults.SelectedValue = CLng(DosiCon.GetCompanyKey(cBRABEZAFilter.CompanyID))
             ShowResults()

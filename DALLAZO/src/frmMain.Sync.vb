@@ -173,7 +173,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub Connect()
-        Dim bConnected As Boolean = False
+        Dim bServerRunning As Boolean = False
         Dim lCount As Long = 0
         Dim sText As String = ""
         Dim sServerVersion As String = ""
@@ -190,11 +190,11 @@ Partial Public Class frmMain
         If Len(DosiCon.Msg) = 0 Then
             AddToText(" ... ok" & vbCrLf, True)
             Try
-                bConnected = DosiCon.Client.isServerRunnning
+                bServerRunning = DosiCon.Client.isServerRunnning
                 sServerVersion = DosiCon.Client.getVersion
             Catch ex As Exception
                 DosiCon.Msg = ex.Message
-                bConnected = False
+                bServerRunning = False
             End Try
         End If
 
@@ -220,14 +220,14 @@ Partial Public Class frmMain
         End If
 
         ' Being connected to the service also requires client credentials to be set.
-        Me.bConnected = bConnected And Not IsNothing(DosiCon.Client.Credentials)
+        Me.bConnected = bServerRunning And Not IsNothing(DosiCon.Client.Credentials)
 
         ' ReadCompanys checks Connected itself and returns at once when not connected.
         ReadCompanys()
 
         ' Nuclides and citizenships are downloaded only when the server answered. The returned
         ' counts are not used.
-        If bConnected Then
+        If bServerRunning Then
             lCount = DosiCon.DownloadNuclides()
             lCount = DosiCon.DownloadCitizenShips()
         End If
