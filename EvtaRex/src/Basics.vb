@@ -349,7 +349,7 @@ Public Class Basics
         tDayOneYear = New DateTime(tStartDate.Year, 12, 31)
         ' The days of the adjusted start's year give the year fraction: 366 in a leap year, else
         ' 365. The example above divides by 365: 1 + 182/365 + 12/8760.
-        lDaysPerYear = Convert.ToInt32(tDayOneYear.DayOfYear)
+        lDaysPerYear = tDayOneYear.DayOfYear
         'Totalyears remaining days
         uTimeDiff.TotalYears += uTimeDiff.Days / lDaysPerYear
         uTimeDiff.TotalYears += uTimeDiff.Hours / (lDaysPerYear * 24)
@@ -1102,7 +1102,7 @@ Public Class Basics
     Public Shared Function ExecuteQueryOLEDB(ByVal con As System.Data.OleDb.OleDbConnection, ByVal sQuery As String) As Integer
         Dim cmdQu As New System.Data.OleDb.OleDbCommand(sQuery, con)
         Try
-            Return Convert.ToInt32(cmdQu.ExecuteNonQuery)
+            Return cmdQu.ExecuteNonQuery
         Catch ex As Exception
             Return -1
         Finally
@@ -1632,10 +1632,10 @@ Public Class Basics
                 Case IO.DriveType.NoRootDirectory : Return eDriveType.NoRootDir
                 Case IO.DriveType.Ram : Return eDriveType.Ram
                 Case IO.DriveType.Unknown : Return eDriveType.Unknown
-                Case Else : Return 0
+                Case Else : Return eDriveType.Unknown
             End Select
         Catch ex As Exception
-            Return 0
+            Return eDriveType.Unknown
         End Try
     End Function
     ''' <summary>
@@ -2042,7 +2042,7 @@ Public Class Basics
     ''' <remarks></remarks>
     Public Shared Function ScreenSaverTimeout() As Integer
         Dim oTimeout As New clsScreenSaverInfo()
-        Dim lTimeout As Integer = Convert.ToInt32(oTimeout.GetScreenSaverTimeOut())
+        Dim lTimeout As Integer = oTimeout.GetScreenSaverTimeOut()
         Return lTimeout
     End Function
     ''' <summary>
@@ -2180,7 +2180,7 @@ Public Class Basics
             .DBProvider = "SQLOLEDB.1"
             ' Taken once at this point, so later culture changes do not reach DecChar.
             .DecChar = System.Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator
-            .DevMode = IIf(System.Diagnostics.Debugger.IsAttached = True, True, False)
+            .DevMode = System.Diagnostics.Debugger.IsAttached
 
             .IniFile = .AppData & "SISy.ini"
             .IniXML = .AppData & "SISy.xml"
