@@ -16,17 +16,12 @@ Public Class JALSANIXBasisForm
     Public Sub FormCenter()
         ' If MyParentForm is Nothing or ShowDialog throws, the error is passed on to the caller
         ' and no dialog appears.
-        Try
-            ' Integer division centres over the parent; e.g. parent Left 100, Width 800, own Width
-            ' 400 gives Left 300.
-            Me.Left = MyParentForm.Left + ((MyParentForm.Width \ 2) - Me.Width \ 2)
-            Me.Top = MyParentForm.Top + ((MyParentForm.Height \ 2) - Me.Height \ 2)
+        ' Integer division centres over the parent; e.g. parent Left 100, Width 800, own Width
+        ' 400 gives Left 300.
+        Me.Left = MyParentForm.Left + ((MyParentForm.Width \ 2) - Me.Width \ 2)
+        Me.Top = MyParentForm.Top + ((MyParentForm.Height \ 2) - Me.Height \ 2)
 
-            ShowDialog(MyParentForm)
-        Catch
-            Throw
-
-        End Try
+        ShowDialog(MyParentForm)
     End Sub
 
 
