@@ -263,6 +263,8 @@ Public Class ThermoFisherTests
         tf.ActUser.lJobNumber = 815
         tf.EPD_GammaAlarm1 = 5
         Assert.Equal(1S, tf.EpdIssueProcedure(nSource, nReason))
+        Invoke(tf, "GetAlarmConfig")
+        Assert.Equal(Enumerable.Repeat(CByte(150), 12), tf.bAlarmDuration)
         Dim tIssued As Date = tf.ActUser.dtEntryDate
         Assert.Equal(1, Reader().Epd_Procedure())
         Threading.Thread.Sleep(1200)

@@ -436,12 +436,11 @@ short ReadAlarmConfig(unsigned char *config, short lenconfig, unsigned char *dur
     return 1;
 }
 
-/* Declared with single bytes by value: the first len entries take that value. */
-short WriteAlarmConfig(unsigned char config, short lenconfig, unsigned char duration, short lenduration)
+short WriteAlarmConfig(unsigned char *config, short lenconfig, unsigned char *duration, short lenduration)
 {
     if (!device()) return 0;
-    if (lenconfig > 0) memset(dev.alarm_config, config, min(lenconfig, ALARM_LEN));
-    if (lenduration > 0) memset(dev.alarm_duration, duration, min(lenduration, ALARM_LEN));
+    if (lenconfig > 0) memcpy(dev.alarm_config, config, min(lenconfig, ALARM_LEN));
+    if (lenduration > 0) memcpy(dev.alarm_duration, duration, min(lenduration, ALARM_LEN));
     return 1;
 }
 

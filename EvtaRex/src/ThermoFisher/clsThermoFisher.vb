@@ -91,7 +91,7 @@ Public Class clsThermoFisher
     Public Declare Function GetErrorDetails Lib "reader2.dll" Alias "GetErrorDetails" (ByRef Source As Short, ByRef Reason As Short, ByRef Data As Short) As Short
     Protected Declare Function ReadErrorStore Lib "reader2.dll" Alias "ReadErrorStore" (ByRef ErrorTime As Integer, ByVal TimeLength As Short, ByRef ErrorCode As Byte, ByVal CodeLength As Short) As Short
     Protected Declare Function ReadAlarmConfig Lib "reader2.dll" Alias "ReadAlarmConfig" (ByRef AlConfig As Byte, ByVal LenOfAlConfig As Short, ByRef AlDuration As Byte, ByVal LenOfAlDuration As Short) As Short
-    Protected Declare Function WriteAlarmConfig Lib "reader2.dll" Alias "WriteAlarmConfig" (ByVal AlConfig As Byte, ByVal LenOfAlConfig As Short, ByVal AlDuration As Byte, ByVal LenOfAlDuration As Short) As Short
+    Protected Declare Function WriteAlarmConfig Lib "reader2.dll" Alias "WriteAlarmConfig" (ByRef AlConfig As Byte, ByVal LenOfAlConfig As Short, ByRef AlDuration As Byte, ByVal LenOfAlDuration As Short) As Short
     Protected Declare Function EndSession Lib "reader2.dll" Alias "EndSession" (ByVal AlarmCtrl As Short, ByVal Duration As Short) As Short
     Protected Declare Function EpdOn Lib "reader2.dll" Alias "EpdOn" () As Short
     Protected Declare Function EpdOff Lib "reader2.dll" Alias "EpdOff" () As Short
@@ -1207,7 +1207,8 @@ Public Class clsThermoFisher
     End Function
 
     ''' <summary>
-    ''' The return value is only the result of reading the alarm config.
+    ''' Reads the alarm config and writes the defaults back where it differs. The return value is
+    ''' the result of the read, or of the write where one was needed.
     ''' </summary>
     Private Function SetAlarmConfig(Optional ByVal DoCommit As Short = 0) As Short
         Dim i As Short
@@ -1225,6 +1226,7 @@ Public Class clsThermoFisher
                 nChanged = 1
             End If
         Next
+        If rc > 0 And nChanged > 0 Then rc = WriteAlarmConfig(bAlarmConfig(0), 12, bAlarmDuration(0), 12)
         Return rc
     End Function
 
