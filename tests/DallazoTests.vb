@@ -10,6 +10,12 @@ Public Class StartTests
         Assert.Empty(msgs)
         Assert.True(f.DosiCon.DBConnected)
         Assert.Equal(ConnectionState.Open, f.cnIRIS.State)
+        Dim ini As New IniFile(Basics.Setting.IniFile)
+        ini.IniWriteString("IRIS", "User", "iris")
+        ini.IniWriteString("Options", "User", "dosicon")
+        WithDialogs(Sub() Invoke(f, "DatabaseOpen"))
+        Assert.Equal("iris", New SqlConnectionStringBuilder(f.cnIRIS.ConnectionString).UserID)
+        Assert.Equal("dosicon", New SqlConnectionStringBuilder(CType(Field(f.DosiCon, "m_Conn"), SqlConnection).ConnectionString).UserID)
         f.Close()
     End Sub
 End Class

@@ -248,6 +248,7 @@ Partial Public Class frmMain
         '==================================================
         Dim sError As String = ""
         Dim con As New SqlConnectionStringBuilder
+        Dim ini As New IniFile(EvtaRex.Basics.Setting.IniFile)
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -261,8 +262,8 @@ Partial Public Class frmMain
                     .DataSource = cIRISSetting.DBServer
                     .InitialCatalog = cIRISSetting.DBName
                     .IntegratedSecurity = False
-                    .UserID = "appuser"
-                    .Password = "CHANGE_ME"
+                    .UserID = ini.IniGetString("IRIS", "User", "")
+                    .Password = ini.IniGetString("IRIS", "Password", "")
                     .MultipleActiveResultSets = True
                     .ConnectTimeout = EvtaRex.Basics.Setting.DBTimeOut
                 End With
@@ -294,8 +295,8 @@ Partial Public Class frmMain
                 .DataSource = EvtaRex.Basics.Setting.DBServer
                 .InitialCatalog = EvtaRex.Basics.Setting.DBName
                 .IntegratedSecurity = False
-                .UserID = "appuser"
-                .Password = "CHANGE_ME"
+                .UserID = ini.IniGetString("Options", "User", "")
+                .Password = ini.IniGetString("Options", "Password", "")
                 .MultipleActiveResultSets = True
                 .ConnectTimeout = EvtaRex.Basics.Setting.DBTimeOut
             End With
